@@ -279,8 +279,12 @@ namespace BelvoRo
                     var bytes = File.ReadAllBytes(path);
                     using (var img = Image.FromStream(new MemoryStream(bytes)))
                     {
-                        attributes["Width"] = img.Width / (img.HorizontalResolution > 0 ? img.HorizontalResolution : 96) * 25.4;
-                        attributes["Height"] = img.Height / (img.VerticalResolution > 0 ? img.VerticalResolution : 96) * 25.4;
+                        // A bitmap file's resolution is read from its header (pixels per metre at offsets 38 and 42).
+                        var bmp = bytes.Length > 46 && bytes[0] == 'B' && bytes[1] == 'M';
+                        double horRes = bmp ? BitConverter.ToInt32(bytes, 38) * 0.0254 : img.HorizontalResolution;
+                        double verRes = bmp ? BitConverter.ToInt32(bytes, 42) * 0.0254 : img.VerticalResolution;
+                        attributes["Width"] = img.Width / (horRes > 0 ? horRes : 96) * 25.4;
+                        attributes["Height"] = img.Height / (verRes > 0 ? verRes : 96) * 25.4;
                     }
                     image = new XElement("image", new XAttribute("file", Path.GetFileName(path)), Convert.ToBase64String(bytes));
                 }

@@ -1,0 +1,59 @@
+Imports System.IO
+Imports eDocStamper2Lib
+Imports eIMSCls
+Imports Xunit
+
+Public Class SettingsTests
+
+    Private Shared Function NewTempFolder() As String
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), "SettingsTests_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(sFolder)
+        Return sFolder
+    End Function
+
+    ' FileList rows of one step, in No order, as "Path|FileName".
+    Private Shared Function Rows(ByVal vList As AppFileListClass, ByVal vProcName As String) As List(Of String)
+        Dim sRows As New List(Of String)
+        Dim sql As New SqlCreateClass(New SqlModuleSQLite(), vList.SQL)
+        sql.AddTable("FileList")
+        sql.Block("and", "条件", "").AddOperator("ProcNo", "=", vList.GetProcNo(vProcName), SqlCreateClass.enumDataType.T_NUMERIC, "")
+        sql.Where = sql.Block("条件", SqlCreateClass.NULL_STRING, "").CreateWhere
+        sql.OtherOption = "order by No asc"
+        vList.SQL.Read(sql.CreateSelect, Sub(args) sRows.Add(args.Field.GetString("Path") & "|" & args.Field.GetString("FileName")), Nothing)
+        Return sRows
+    End Function
+
+    <Fact>
+    Public Sub FileListKeepsRowsByStepName()
+        Dim sDb As String = Path.Combine(NewTempFolder(), "list.db")
+        Dim sList As New AppFileListClass(sDb)
+        sList.AddFileList("InputFileList", "/in", "b'2.xdw", 2)
+        sList.AddFileList("InputFileList", "/in", "a.xdw", 1)
+        sList.AddFileList("Other", "/in", "a.xdw", 1)
+        ' The same file twice in one step breaks the key (ProcNo, Path, FileName).
+        Assert.ThrowsAny(Of Exception)(Sub() sList.AddFileList("InputFileList", "/in", "a.xdw", 3))
+        sList.RemoveFile("Other", "/in", "a.xdw")
+        sList.DisConnect()
+
+        sList = New AppFileListClass(sDb)
+        Assert.Equal({"/in|a.xdw", "/in|b'2.xdw"}, Rows(sList, "InputFileList"))
+        Assert.Empty(Rows(sList, "Other"))
+        ' ClearAll(True) keeps FileList and the step numbers.
+        sList.ClearAll(True)
+        Assert.Equal(2, Rows(sList, "InputFileList").Count)
+        sList.ClearAll(False)
+        Assert.Empty(Rows(sList, "InputFileList"))
+        sList.DisConnect()
+    End Sub
+
+    <Fact>
+    Public Sub CreateFileNameNumbersTakenNames()
+        Dim sFolder As String = NewTempFolder()
+        Dim sFile As String = Path.Combine(sFolder, "qr.bmp")
+        Assert.Equal(sFile, FileSystemClass.CreateFileName(sFile))
+        File.WriteAllText(sFile, "")
+        Assert.Equal(Path.Combine(sFolder, "qr_0001.bmp"), FileSystemClass.CreateFileName(sFile))
+        File.WriteAllText(Path.Combine(sFolder, "qr_0001.bmp"), "")
+        Assert.Equal(Path.Combine(sFolder, "qr_0002.bmp"), FileSystemClass.CreateFileName(sFile))
+    End Sub
+End Class

@@ -7,21 +7,21 @@ Public Class CommandLineTests
 
     <Fact>
     Public Sub SwitchTakesItsValuesAndTheRestAreFiles()
-        Dim r = CommandLineClass2.ParseArgs({"-P", "batch1", "a.xdw", "-p", "batch2", "b.xdw"}, Spec)
+        Dim r = CommandLineClass.ParseArgs({"-P", "batch1", "a.xdw", "-p", "batch2", "b.xdw"}, Spec)
         Assert.Equal({"batch1", "batch2"}, r("p"))
         Assert.Equal({"a.xdw", "b.xdw"}, r(""))
     End Sub
 
     <Fact>
     Public Sub UnknownSwitchIsAFileAndEscapeEndsSwitches()
-        Dim r = CommandLineClass2.ParseArgs({"-x", "--", "-p", "c.xdw"}, Spec)
+        Dim r = CommandLineClass.ParseArgs({"-x", "--", "-p", "c.xdw"}, Spec)
         Assert.Equal({"-x", "-p", "c.xdw"}, r(""))
         Assert.False(r.ContainsKey("p"))
     End Sub
 
     <Fact>
     Public Sub SwitchWithoutValueIsPresentButEmptyAndNoFileKey()
-        Dim r = CommandLineClass2.ParseArgs({"-p"}, Spec)
+        Dim r = CommandLineClass.ParseArgs({"-p"}, Spec)
         Assert.Empty(r("p"))
         Assert.False(r.ContainsKey(""))
     End Sub

@@ -82,7 +82,7 @@ namespace eDocStamper2Command
                     // handling.
                     CommonLibClass.SetGregorianCalendar();
                     mRetrunValue = 0;
-                    Dictionary<string, List<string>> dictionary = Standard.ParseArgs(s: args, nameValueList: new Dictionary<string, int>
+                    Dictionary<string, List<string>> dictionary = CommandLineClass.ParseArgs(args, new Dictionary<string, int>
                     {
                         {
                             "?",
@@ -92,7 +92,7 @@ namespace eDocStamper2Command
                             "p",
                             1
                         }
-                    }, valueList: null, noSwitch: false);
+                    });
                     if (dictionary.ContainsKey("?"))
                     {
                         Console.WriteLine("◆使用方法");
@@ -400,7 +400,7 @@ namespace eDocStamper2Command
 
         /// <summary>
         /// Maps each entry's display "Text" to its key under \Home\BatchList\, taking only
-        /// string-typed entries tagged "BatchType". If the path is missing the map is empty, so
+        /// thread entries tagged "BatchType". If the path is missing the map is empty, so
         /// every -p name fails with -2. Two entries with the same Text make Add throw, which Main
         /// reports as -90.
         /// </summary>
@@ -418,7 +418,7 @@ namespace eDocStamper2Command
                 {
                     foreach (string item in thread.Keys())
                     {
-                        if (thread.get_DataType(item) == TreeDBClass.eDataType.TString)
+                        if (thread.get_DataType(item) == TreeDBClass.eDataType.Thread)
                         {
                             TreeDBClass thread2 = thread.get_Thread(item);
                             if (thread2.Exists("Tag") && Operators.CompareString(thread2.get_DataValue("Tag"), "BatchType", TextCompare: false) == 0)

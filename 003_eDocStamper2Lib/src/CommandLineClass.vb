@@ -1,4 +1,4 @@
-Public Class CommandLineClass2
+Public Class CommandLineClass
 
     Public Shared Function ParseArgs(args() As String, Optional switchSpecification As Dictionary(Of String, Integer) = Nothing) As Dictionary(Of String, List(Of String))
         ' allowedSwitches must be lower-case!!!

@@ -56,4 +56,32 @@ Public Class SettingsTests
         File.WriteAllText(Path.Combine(sFolder, "qr_0001.bmp"), "")
         Assert.Equal(Path.Combine(sFolder, "qr_0002.bmp"), FileSystemClass.CreateFileName(sFile))
     End Sub
+    ' The placeholder that stands for the maker's secret password A, as in AppCommonClass.
+    Private Const PASSWORD_A As String = "<PRODUCT_ID_PASSWORD_A>"
+
+    <Fact>
+    Public Sub CheckProductIDStartsTheTrialOnFirstUse()
+        Dim sInfo As String = Path.Combine(NewTempFolder(), "info.db")
+        Dim sLastDay As String = Format(Today.AddDays(29), "yyyy年M月d日")
+        Dim sMessage As String = AppCommonClass.CheckProductID(sInfo, New TreeDBClass(sInfo, 256))
+        Assert.StartsWith("試用期間中です。", sMessage)
+        Assert.Contains(sLastDay, sMessage)
+    End Sub
+
+    <Fact>
+    Public Sub CheckProductIDCountsFromTheStoredStartDay()
+        Dim sInfo As String = Path.Combine(NewTempFolder(), "info.db")
+        Dim sConfigInfo As New TreeDBClass(sInfo, 256)
+        ' Stored as SetTraialDay stores the start day; a stored day is not restarted.
+        Dim sStart As DateTime = Today.AddDays(-10)
+        sConfigInfo.CreateThread("ProductInfo").AddData(CryptRc4Class.Byte2Hex(CryptRc4Class.Crypt(Format(sStart, "yyyy/MM/dd"), PASSWORD_A)), "TrialDay")
+        Assert.StartsWith("試用期間中です。試用期間は " & Format(sStart.AddDays(29), "yyyy年M月d日"), AppCommonClass.CheckProductID(sInfo, sConfigInfo))
+        sStart = Today.AddDays(-31)
+        sConfigInfo.CreateThread("ProductInfo").AddData(CryptRc4Class.Byte2Hex(CryptRc4Class.Crypt(Format(sStart, "yyyy/MM/dd"), PASSWORD_A)), "TrialDay")
+        Assert.Equal("試用期間を過ぎました。試用期間は " & Format(sStart.AddDays(29), "yyyy年M月d日") & " までです。",
+                     AppCommonClass.CheckProductID(sInfo, sConfigInfo))
+        ' A start day that does not decrypt to a date does not count as a trial.
+        sConfigInfo.CreateThread("ProductInfo").AddData("00", "TrialDay")
+        Assert.DoesNotContain("試用期間中です。", AppCommonClass.CheckProductID(sInfo, sConfigInfo))
+    End Sub
 End Class

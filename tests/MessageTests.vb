@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports eDocStamper2Lib
 Imports Xunit
 
@@ -39,6 +40,51 @@ Public Class MessageTests
         Dim xLines As String() = File.ReadAllLines(xFile)
         Assert.Equal(2, xLines.Length)
         Assert.EndsWith(" second", xLines(1))
+    End Sub
+
+    <Fact>
+    Public Sub MessageFromAWorkerThreadReachesEveryOutputOfItsNameOnTheFormThread()
+        Dim xLogPath As String = Path.Combine(NewFolder(), "Log.txt")
+        Using xForm As New Form, xListView As New ListView With {.Name = "livLogList", .View = View.Details}
+            xListView.Columns.Add("内容").Name = "Message"
+            xForm.Controls.Add(xListView)
+            xForm.Show()
+            Dim xMsg As New MessageControlClass With {.Form = xForm}
+            xMsg.RegisterObject("正常", xListView.Name, New ListViewMessage(xListView, "", ListViewMessage.eListSequence.Ascending, 100))
+            xMsg.RegisterObject("正常", "Log1", New LogClassMessage(New LogClass(xLogPath, LogClass.eLogType.Cyclic, LogClass.eFileCycle.Day)))
+            xMsg.RegisterObject("エラー", "Log2", New LogClassMessage(New LogClass(xLogPath & "2", LogClass.eLogType.Cyclic, LogClass.eFileCycle.Day)))
+            Dim xEvents As New List(Of String)
+            AddHandler xMsg.eMessageOut, Sub(vName As String, vControlName As String, vMessage As String)
+                                             xEvents.Add(vName & "/" & vControlName & "/" & vMessage & "/" & xForm.InvokeRequired)
+                                         End Sub
+            Dim xTask As Task = Task.Run(Sub() xMsg.MessageOut("done"))
+            Do Until xTask.IsCompleted
+                Application.DoEvents()
+            Loop
+            xTask.Wait()
+            Assert.Equal({"正常/livLogList/done/False", "正常/Log1/done/False"}, xEvents)
+            Assert.Equal("done", xListView.Items(0).SubItems("Message").Text)
+            Assert.EndsWith(" done", File.ReadAllText(xLogPath).TrimEnd())
+            Assert.False(File.Exists(xLogPath & "2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ListViewRowsAreFilledByColumnNameAndReplacedByKey()
+        Using xListView As New ListView
+            xListView.Columns.Add("名前").Name = "Name"
+            xListView.Columns.Add("値").Name = "Value"
+            Dim xOutput As New ListViewMessage(xListView, "", ListViewMessage.eListSequence.Bottom, 2) With {.NameOfMessage = "Name"}
+            xOutput.SetSubItemMessage("Value", "1")
+            xOutput.MessageOut("a", "GlobalData", "a")
+            xOutput.MessageOut("b", "GlobalData", "b")
+            xOutput.SetSubItemMessage("Value", "2")
+            xOutput.MessageOut("a", "GlobalData", "a")
+            Assert.Equal(2, xListView.Items.Count)
+            Assert.Equal("2", xListView.Items("a").SubItems("Value").Text)
+            xOutput.MessageOut("c", "GlobalData", "c")
+            Assert.Equal({"b", "c"}, xListView.Items.Cast(Of ListViewItem).Select(Function(vItem) vItem.Name))
+        End Using
     End Sub
 
 End Class

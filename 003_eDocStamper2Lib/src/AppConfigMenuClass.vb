@@ -131,18 +131,21 @@ Public Class AppMacroInConfigMenu
     Inherits BaseContextMenuClass
 
     Private mSettingData As TreeDBClass
-    Private mTreeCtrl As TreeAndPanelContorlForTreeDBClass
 
     Public Sub New(ByVal vForm As Form, ByVal vSettingData As TreeDBClass, ByVal vTreeCtrl As TreeAndPanelContorlForTreeDBClass)
         MyBase.New(vForm)
         mSettingData = vSettingData
-        mTreeCtrl = vTreeCtrl
     End Sub
 
     Public Sub AddCustomMenuOfTextBox(ByVal vNode As TreeNode)
         Dim subMenu As ToolStripMenuItem = AddSubMenu(mContextMenuStrip.Items, "Sub1", "マクロ")
-        For Each macro As String In {"{%DATE(yyyyMMdd)}", "{%DATE(yyyyMM)}", "{%DATE(yyyy)}", "{%DATE(書式文字列[,オプション])}"}
+        For Each macro As String In {"{%DATE(書式文字列[,オプション])}", "{%DATE(yyyyMMdd)}", "{%DATE(yyyyMM)}", "{%DATE(yyyy)}"}
             AddMenu(AddressOf Macro_Click, subMenu.DropDownItems, "Date", "日付取得 " & macro, macro)
+        Next
+        Dim globalData As New List(Of String) From {"名前"}
+        If mSettingData.ExistsOfPath("\Home\HomeType\livGlobalDataList\ListViewItem\") Then globalData.AddRange(mSettingData.ThreadOfPath("\Home\HomeType\livGlobalDataList\ListViewItem\").Keys)
+        For Each name As String In globalData
+            AddMenu(AddressOf Macro_Click, subMenu.DropDownItems, "GetGlobalData", "グローバルデータ取得 {%GET_GLOBAL_DATA(" & name & ")}", "{%GET_GLOBAL_DATA(" & name & ")}")
         Next
     End Sub
 

@@ -77,10 +77,10 @@ Public Class AppConfigMenuClass
         AddEditMenu(vClick, "Proc")
     End Sub
 
-    ''' <summary>The steps that can be added under vNode: annotations inside a page loop, file steps elsewhere.</summary>
+    ''' <summary>The steps that can be added under vNode: annotations in a page loop (or an If in one), file steps elsewhere.</summary>
     Private Sub AddStepMenu(ByVal vClick As dClick, ByVal vNode As TreeNode)
         With mContextMenuStrip
-            If CStr(vNode.Tag) = "LoopXdwPageType" Then
+            If mTreeCtrl.GetNode(vNode, "LoopXdwPageType") IsNot Nothing Then
                 AddAnnotationMenu(vClick)
             Else
                 AddMenu(vClick, .Items, "AddLoop", "ファイルの繰り返しの追加", "AddLoop")

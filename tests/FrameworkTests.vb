@@ -80,6 +80,11 @@ Public Class FrameworkTests
             Assert.Equal("ReadWrite", .Thread("cboA").DataValue("SelectedValue"))
             Assert.Equal("MS 明朝", .Thread("livA").Thread("ListViewItem").Thread("フォント名").Thread("SubItem").DataValue("Value"))
         End With
+        ' a deleted node's panel is not written back when the next node is shown
+        ctrl.RemovePanel(setting, ctrl.GetFullPathOfKey(batch1))
+        tree.Nodes.Remove(batch1)
+        ctrl.ChangePanel(form, batch2, setting)
+        Assert.Empty(setting.Thread("Batch").Keys())
     End Sub
 
     <Fact>
@@ -92,9 +97,9 @@ Public Class FrameworkTests
         Dim gone As TreeNode = ctrl.AddNode(batch.Nodes, "Loop", "ファイルの繰り返し2", "Loop")
         Dim saveLoad As New TreeViewSaveLoadForTreeDBClass(tree, Nothing) With {.TreeData = setting}
         saveLoad.Save()
-        ' a step inserted before the others, one moved and one deleted after the first save
+        ' after the first save a step is inserted before the others, two are swapped and one is deleted
         Dim copy As TreeNode = ctrl.InsertNode(0, batch.Nodes, "FileCopy", "ファイルコピー1", "FileCopy")
-        ctrl.MoveNode(copy, copy.NextNode)
+        ctrl.MoveNode(gone, batch.Nodes(1))
         ctrl.RemovePanel(setting, ctrl.GetFullPathOfKey(gone))
         batch.Nodes.Remove(gone)
         tree.SelectedNode = copy
@@ -106,10 +111,10 @@ Public Class FrameworkTests
         load.LoadSelectedNode("\", "")
         Assert.Equal(1, tree2.Nodes.Count)
         Dim steps = tree2.Nodes("Batch").Nodes
-        Assert.Equal({"Loop", "FileCopy"}, {steps(0).Name, steps(1).Name})
-        Assert.Equal({"ファイルの繰り返し1", "ファイルコピー1"}, {steps(0).Text, steps(1).Text})
-        Assert.Equal("FileCopyType", steps(1).Tag)
-        Assert.Same(steps(1), tree2.SelectedNode)
+        Assert.Equal({"FileCopy", "Loop"}, {steps(0).Name, steps(1).Name})
+        Assert.Equal({"ファイルコピー1", "ファイルの繰り返し1"}, {steps(0).Text, steps(1).Text})
+        Assert.Equal("FileCopyType", steps(0).Tag)
+        Assert.Same(steps(0), tree2.SelectedNode)
     End Sub
 
     <Fact>

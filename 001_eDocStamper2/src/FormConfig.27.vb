@@ -112,4 +112,100 @@ Partial Class FormConfig
 
     End Sub
 
+    Private Sub btnSequentialNumberListAddSequentialNumber_Click(sender As Object, e As EventArgs) Handles btnSequentialNumberListAddSequentialNumber.Click
+        Try
+            AddSequentialNumber()
+        Catch ex As Exception
+            ErrorMessage(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Builds the sequential-number list panel in the same layout as CreatePanelScheduleList: a
+    ''' title bar, the add button and a hint. PanelSequentialNumberList comes from CreatePanel.
+    ''' </summary>
+    Private Sub CreatePanelSequentialNumberList()
+
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.btnSequentialNumberListAddSequentialNumber = New System.Windows.Forms.Button()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.SequentialNumberListPanel2 = New System.Windows.Forms.Panel()
+        Me.SequentialNumberListPanel1 = New System.Windows.Forms.Panel()
+        Me.PanelSequentialNumberList.SuspendLayout()
+        Me.SequentialNumberListPanel2.SuspendLayout()
+        Me.SequentialNumberListPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'PanelSequentialNumberList
+        '
+        Me.PanelSequentialNumberList.Controls.Add(Me.SequentialNumberListPanel2)
+        Me.PanelSequentialNumberList.Controls.Add(Me.SequentialNumberListPanel1)
+        Me.PanelSequentialNumberList.Controls.Add(Me.Label24)
+        Me.PanelSequentialNumberList.Location = New System.Drawing.Point(12, 27)
+        Me.PanelSequentialNumberList.Name = "PanelSequentialNumberList"
+        Me.PanelSequentialNumberList.Size = New System.Drawing.Size(513, 229)
+        Me.PanelSequentialNumberList.TabIndex = 43
+        '
+        'Label3
+        '
+        Me.Label3.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Label3.Font = New System.Drawing.Font("メイリオ", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label3.Location = New System.Drawing.Point(10, 10)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(493, 45)
+        Me.Label3.TabIndex = 13
+        Me.Label3.Text = "ツリーのノードの右クリックメニューからも連番を追加できます。"
+        '
+        'btnSequentialNumberListAddSequentialNumber
+        '
+        Me.btnSequentialNumberListAddSequentialNumber.Font = New System.Drawing.Font("メイリオ", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.btnSequentialNumberListAddSequentialNumber.Location = New System.Drawing.Point(14, 15)
+        Me.btnSequentialNumberListAddSequentialNumber.Name = "btnSequentialNumberListAddSequentialNumber"
+        Me.btnSequentialNumberListAddSequentialNumber.Size = New System.Drawing.Size(150, 28)
+        Me.btnSequentialNumberListAddSequentialNumber.TabIndex = 12
+        Me.btnSequentialNumberListAddSequentialNumber.Text = "連番の追加"
+        Me.btnSequentialNumberListAddSequentialNumber.UseVisualStyleBackColor = True
+        '
+        'Label24
+        '
+        Me.Label24.BackColor = System.Drawing.Color.Gray
+        Me.Label24.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Label24.Font = New System.Drawing.Font("メイリオ", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label24.Location = New System.Drawing.Point(0, 0)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Padding = New System.Windows.Forms.Padding(5, 0, 0, 0)
+        Me.Label24.Size = New System.Drawing.Size(513, 18)
+        Me.Label24.TabIndex = 11
+        Me.Label24.Text = "連番設定"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'SequentialNumberListPanel2
+        '
+        Me.SequentialNumberListPanel2.Controls.Add(Me.Label3)
+        Me.SequentialNumberListPanel2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.SequentialNumberListPanel2.Location = New System.Drawing.Point(0, 73)
+        Me.SequentialNumberListPanel2.Name = "SequentialNumberListPanel2"
+        Me.SequentialNumberListPanel2.Padding = New System.Windows.Forms.Padding(10)
+        Me.SequentialNumberListPanel2.Size = New System.Drawing.Size(513, 69)
+        Me.SequentialNumberListPanel2.TabIndex = 18
+        '
+        'SequentialNumberListPanel1
+        '
+        Me.SequentialNumberListPanel1.Controls.Add(Me.btnSequentialNumberListAddSequentialNumber)
+        Me.SequentialNumberListPanel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.SequentialNumberListPanel1.Location = New System.Drawing.Point(0, 18)
+        Me.SequentialNumberListPanel1.Name = "SequentialNumberListPanel1"
+        Me.SequentialNumberListPanel1.Size = New System.Drawing.Size(513, 55)
+        Me.SequentialNumberListPanel1.TabIndex = 17
+        '
+        'SplitContainer1.Panel2
+        '
+        Me.SplitContainer1.Panel2.Controls.Add(Me.PanelSequentialNumberList)
+        Me.PanelSequentialNumberList.ResumeLayout(False)
+        Me.SequentialNumberListPanel2.ResumeLayout(False)
+        Me.SequentialNumberListPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
 End Class

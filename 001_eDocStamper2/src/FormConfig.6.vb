@@ -1,8 +1,6 @@
 Partial Public Class FormConfig
     Inherits System.Windows.Forms.Form
 
-    Private Property mTreeCtrl As eDocStamper2Lib.TreeAndPanelContorlForTreeDBClass
-
 #Region "全局列表"
 
     ''' <summary> 全局列表上移 </summary>

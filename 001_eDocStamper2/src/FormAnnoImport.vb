@@ -5,13 +5,13 @@
 Public Class FormAnnoImport
     Inherits System.Windows.Forms.Form
 
-    Private txtFileName As New TextBox With {.Location = New Point(100, 12), .Width = 250}
-    Private WithEvents btnFileName As New Button With {.Location = New Point(356, 10), .Size = New Size(60, 24), .Text = "参照..."}
-    Private txtPage As New TextBox With {.Location = New Point(100, 42), .Width = 250}
-    Private cboBasePoint As New ComboBox With {.Location = New Point(100, 72), .Width = 120, .DropDownStyle = ComboBoxStyle.DropDownList}
-    Private chkInside As New CheckBox With {.Location = New Point(100, 102), .AutoSize = True, .Text = "ページ内に収める", .Checked = True}
-    Private btnOK As New Button With {.Location = New Point(250, 140), .Size = New Size(80, 26), .Text = "OK", .DialogResult = DialogResult.OK}
-    Private btnCancel As New Button With {.Location = New Point(336, 140), .Size = New Size(80, 26), .Text = "キャンセル", .DialogResult = DialogResult.Cancel}
+    Friend txtFileName As New TextBox With {.Location = New Point(100, 12), .Width = 250}
+    Friend WithEvents btnFileName As New Button With {.Location = New Point(356, 10), .Size = New Size(60, 24), .Text = "参照..."}
+    Friend txtPage As New TextBox With {.Location = New Point(100, 42), .Width = 250}
+    Friend cboBasePoint As New ComboBox With {.Location = New Point(100, 72), .Width = 120, .DropDownStyle = ComboBoxStyle.DropDownList}
+    Friend chkInside As New CheckBox With {.Location = New Point(100, 102), .AutoSize = True, .Text = "ページ内に収める", .Checked = True}
+    Friend btnOK As New Button With {.Location = New Point(250, 140), .Size = New Size(80, 26), .Text = "OK", .DialogResult = DialogResult.OK}
+    Friend btnCancel As New Button With {.Location = New Point(336, 140), .Size = New Size(80, 26), .Text = "キャンセル", .DialogResult = DialogResult.Cancel}
 
     Public Sub New()
         Me.Text = "注釈のインポート"

@@ -85,7 +85,7 @@ Partial Public Class FormConfig
     ''' プロセス一覧取得
     ''' </summary>
     ''' <returns></returns>
-    Private Function GetProcList() As List(Of KeyValuePair(Of String, String))
+    Friend Shared Function GetProcList() As List(Of KeyValuePair(Of String, String))
         Dim lstProcList = New List(Of KeyValuePair(Of String, String))
 
         ' A missing batch path yields an empty list, leaving both setting controls empty.

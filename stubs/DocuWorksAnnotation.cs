@@ -53,7 +53,7 @@ namespace BelvoRo
         private static readonly HashSet<string> Toggles = new HashSet<string>
         {
             "FontStyleBold", "FontStyleItalic", "FontStyleStrikeOut", "FontStyleUnderline", "TextAutoResizeHeight",
-            "FillStyle", "FillTransparent", "BorderStyle", "BorderTransparent", "WordWrap", "FitOnPage",
+            "FillStyle", "FillTransparent", "BorderStyle", "BorderTransparent", "WordWrap", "FitOnPage", "Hold",
         };
 
         /// <summary>What an attribute reads before it is set; the others read "" (0).</summary>
@@ -317,5 +317,7 @@ namespace BelvoRo
         public PropertyAttribute<int> BorderType { get { return new PropertyAttribute<int>(a, "BorderType"); } }
         public PropertyAttribute<int> ArrowheadType { get { return new PropertyAttribute<int>(a, "ArrowheadType"); } }
         public PropertyAttribute<int> ArrowheadStyle { get { return new PropertyAttribute<int>(a, "ArrowheadStyle"); } }
+        /// <summary>Whether the annotation is fixed in place (位置を固定する) in the viewer.</summary>
+        public PropertyAttribute<XDW_TOGGLE> Hold { get { return new PropertyAttribute<XDW_TOGGLE>(a, "Hold"); } }
     }
 }

@@ -506,45 +506,51 @@ Public Class AppBaseMacroClass
         Dim vNow As DateTime = System.DateTime.Now
 
         If vArray.Count > 1 Then
-            ' The offset must be the whole second argument: a sign, digits and one unit letter,
-            ' such as "+3d" or "-2w". Anything else, such as a missing sign or a trailing space,
-            ' is silently ignored and the current time is used unchanged.
-            Dim vMatch As Match = Regex.Match(vArray.Item(1).ToString, "^([+-])(\d+)([qyMdwhms])$")
-            If vMatch.Success Then
-                Dim vSign As Integer = 1
-                ' A count above Integer.MaxValue makes Integer.Parse throw an OverflowException. A
-                ' count that moves the date outside the DateTime range makes the Add call throw
-                ' instead.
-                Dim vCnt As Integer = Integer.Parse(vMatch.Groups(2).Value)
-                Dim vCode As String = vMatch.Groups(3).Value
-                If vMatch.Groups(1).Value = "-" Then
-                    vSign = -1
-                End If
-                ' Unit letters are case-sensitive: M is months and m is minutes. q is a quarter,
-                ' so "-1q" goes back 3 months, and w is 7 days, so "+2w" adds 14 days.
-                Select Case (vCode)
-                    Case "q"
-                        vNow = vNow.AddMonths(vCnt * 3 * vSign)
-                    Case "y"
-                        vNow = vNow.AddYears(vCnt * vSign)
-                    Case "M"
-                        vNow = vNow.AddMonths(vCnt * vSign)
-                    Case "d"
-                        vNow = vNow.AddDays(vCnt * vSign)
-                    Case "w"
-                        vNow = vNow.AddDays(vCnt * 7 * vSign)
-                    Case "h"
-                        vNow = vNow.AddHours(vCnt * vSign)
-                    Case "m"
-                        vNow = vNow.AddMinutes(vCnt * vSign)
-                    Case "s"
-                        vNow = vNow.AddSeconds(vCnt * vSign)
-                End Select
-
-            End If
+            vNow = AddDateOption(vNow, vArray.Item(1).ToString)
         End If
         ' Argument 0 is the format string. It is applied after any offset.
         Return CommonLibClass.FormatDateTimeJp(vNow, vArray.Item(0).ToString)
+    End Function
+
+    ''' <summary>Applies an offset option such as "+3d" of DATE and START_DATE to a date.</summary>
+    Protected Function AddDateOption(ByVal vNow As DateTime, ByVal vOption As String) As DateTime
+        ' The offset must be the whole second argument: a sign, digits and one unit letter,
+        ' such as "+3d" or "-2w". Anything else, such as a missing sign or a trailing space,
+        ' is silently ignored and the current time is used unchanged.
+        Dim vMatch As Match = Regex.Match(vOption, "^([+-])(\d+)([qyMdwhms])$")
+        If vMatch.Success Then
+            Dim vSign As Integer = 1
+            ' A count above Integer.MaxValue makes Integer.Parse throw an OverflowException. A
+            ' count that moves the date outside the DateTime range makes the Add call throw
+            ' instead.
+            Dim vCnt As Integer = Integer.Parse(vMatch.Groups(2).Value)
+            Dim vCode As String = vMatch.Groups(3).Value
+            If vMatch.Groups(1).Value = "-" Then
+                vSign = -1
+            End If
+            ' Unit letters are case-sensitive: M is months and m is minutes. q is a quarter,
+            ' so "-1q" goes back 3 months, and w is 7 days, so "+2w" adds 14 days.
+            Select Case (vCode)
+                Case "q"
+                    vNow = vNow.AddMonths(vCnt * 3 * vSign)
+                Case "y"
+                    vNow = vNow.AddYears(vCnt * vSign)
+                Case "M"
+                    vNow = vNow.AddMonths(vCnt * vSign)
+                Case "d"
+                    vNow = vNow.AddDays(vCnt * vSign)
+                Case "w"
+                    vNow = vNow.AddDays(vCnt * 7 * vSign)
+                Case "h"
+                    vNow = vNow.AddHours(vCnt * vSign)
+                Case "m"
+                    vNow = vNow.AddMinutes(vCnt * vSign)
+                Case "s"
+                    vNow = vNow.AddSeconds(vCnt * vSign)
+            End Select
+
+        End If
+        Return vNow
     End Function
 
     Private Function Round(ByVal vArray As ArrayList) As String

@@ -283,6 +283,8 @@ Public Class AppExecClass
                                 '    //ノードを処理する処理
                                 Me.MessageOut(vCurrent, .DataValue("Text") & "処理中")
                                 ProcName = .DataValue("Text")
+                                ' START_DATE and GET_SEQ_NO_AND_COUNT_UP read when a step started.
+                                mDataManager.AddStringByName(ProcName, Now.ToString("o"), AppDataManagerClass.enumObjectTypeByName.StartTime)
 
                                 Select Case .DataValue("Tag")
                                     Case "LoopFileType"

@@ -49,7 +49,7 @@ Public Class MacroTests
     <Fact>
     Public Sub GlobalDataComesFromTheCommonSettings()
         Dim sConfig As TreeDBClass = NewSettings()
-        sConfig.CreateThread("Home").CreateThread("HomeType").CreateThread("livGlobalDataList").CreateThread("ListViewItem").CreateThread("会社").CreateThread("SubItem").CreateThread("String").AddData("ACME", "Value")
+        sConfig.CreateThread("Home").CreateThread("HomeType").CreateThread("livGlobalDataList").CreateThread("ListViewItem").CreateThread("会社").CreateThread("SubItem").AddData("ACME", "String")
         Assert.Equal("\\srv\ACME\", ParseInConfig(sConfig, "\\srv\{%GET_GLOBAL_DATA(会社)}\"))
         Assert.Throws(Of AppException)(Function() ParseInConfig(sConfig, "{%GET_GLOBAL_DATA(none)}"))
     End Sub

@@ -41,11 +41,11 @@ Public Class AppMacroInConfigClass
         If vArray.Count <> 1 Then
             Throw New AppException("GET_GLOBAL_DATAマクロの引数は1つ指定してください。")
         End If
-        Dim wPath As String = "\Home\HomeType\livGlobalDataList\ListViewItem\" & vArray.Item(0).ToString & "\SubItem\String\"
-        If Not vConfig.ExistsOfPath(wPath) Then
+        Dim wPath As String = "\Home\HomeType\livGlobalDataList\ListViewItem\" & vArray.Item(0).ToString & "\SubItem\"
+        If Not vConfig.ExistsOfPath(wPath & "String\") Then
             Throw New AppException("GET_GLOBAL_DATAマクロで指定されたグローバルデータが見つかりません。名前=""" & vArray.Item(0).ToString & """")
         End If
-        Return vConfig.ThreadOfPath(wPath).DataValue("Value")
+        Return vConfig.ThreadOfPath(wPath).DataValue("String")
     End Function
 
 End Class

@@ -2,6 +2,8 @@ Imports eDocStamper2Lib
 Imports eDocStamper2Lib.CommonLibClass
 Imports eDocStamper2Lib.AppCommonClass
 
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
+
 ''' <summary>
 ''' 設定プログラムの起動と、各画面で共有する設定ファイル
 ''' </summary>
@@ -25,26 +27,35 @@ Module ModuleMain
     <STAThread()>
     Public Sub Main()
         Try
-            SetGregorianCalendar()
-
             Application.EnableVisualStyles()
             Application.SetCompatibleTextRenderingDefault(False)
 
-            SetIniFile(gIni, gConfig, gConfigInfo)
-
-            '製品登録のチェック
-            Dim aRes As String = CheckProductID(gIni.InfoIniFileName, gConfigInfo)
-            ' As in the plug-in and the command line, a trial message lets the program go on.
-            If aRes <> "" And aRes.IndexOf("試用期間中です。") <> 0 Then
-                MsgBox(aRes)
-                Exit Sub
-            End If
-
-            Call (New FormConfig).ShowDialog()
+            Dim aForm As FormConfig = StartUp()
+            If aForm IsNot Nothing Then aForm.ShowDialog()
         Catch ex As Exception
             ErrorMessage(ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Opens the settings files and checks the product registration, as the plug-in and the
+    ''' command line do. Returns the settings window, or Nothing when the check refuses.
+    ''' </summary>
+    Public Function StartUp() As FormConfig
+        SetGregorianCalendar()
+
+        SetIniFile(gIni, gConfig, gConfigInfo)
+
+        '製品登録のチェック
+        Dim aRes As String = CheckProductID(gIni.InfoIniFileName, gConfigInfo)
+        ' A trial message lets the program go on; any other message ends it.
+        If aRes <> "" And aRes.IndexOf("試用期間中です。") <> 0 Then
+            MsgBox(aRes)
+            Return Nothing
+        End If
+
+        Return New FormConfig
+    End Function
 
     ''' <summary>
     ''' エラーメッセージ

@@ -1,0 +1,191 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports eDocStamper2
+Imports eDocStamper2Lib
+Imports Xunit
+
+''' <summary>
+''' The configuration program (001) driven through the window its start creates. Each test keeps
+''' its settings files in its own folder (XDG_CONFIG_HOME, where SetIniFile puts them).
+''' </summary>
+Public Class ConfigTests
+
+    ' One stand-in document page with a text, a rectangle and a line annotation.
+    Private Const StandInDocument As String =
+        "<xdw version=""8"" permission=""2""><page width=""210"" height=""297"" pageType=""application"" horRes=""300"" verRes=""300"" color=""1"" imageDepth=""24"">" &
+        "<annotation type=""テキスト""><attribute name=""X"">20</attribute><attribute name=""Y"">15</attribute><attribute name=""Text"">旧</attribute></annotation>" &
+        "<annotation type=""矩形""><attribute name=""X"">15</attribute><attribute name=""Y"">10</attribute><attribute name=""Width"">40</attribute><attribute name=""Height"">15</attribute></annotation>" &
+        "<annotation type=""直線""><attribute name=""X"">20</attribute><attribute name=""Y"">30</attribute><attribute name=""HorVec"">170</attribute><attribute name=""VerVec"">0</attribute></annotation>" &
+        "</page></xdw>"
+
+    Private Shared Function NewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ConfigTests_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' Starts the program as its Sub Main does, with the settings files under aFolder, and shows
+    ''' the window.
+    ''' </summary>
+    Private Shared Function Start(ByVal aFolder As String) As FormConfig
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", aFolder)
+        Dim form As FormConfig = ModuleMain.StartUp()
+        Dim messages As List(Of String) = Answer(Sub() form.Show())
+        Assert.Empty(messages)
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Runs aAction while a timer answers the windows it opens: message boxes are closed and their
+    ''' texts returned, any other dialog is handed to aDialog.
+    ''' </summary>
+    Private Shared Function Answer(ByVal aAction As Action, Optional ByVal aDialog As Action(Of Form) = Nothing) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim answered As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If f.Modal AndAlso answered.Add(f) Then
+                        If f.GetType().Name = "MessageBoxForm" Then
+                            texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                            f.Close()
+                        ElseIf aDialog IsNot Nothing Then
+                            aDialog(f)
+                        End If
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            aAction()
+            Application.DoEvents()
+        Finally
+            timer.Stop()
+        End Try
+        Return texts
+    End Function
+
+    Private Shared Function FindNode(ByVal aNodes As TreeNodeCollection, ByVal aTag As String) As TreeNode
+        For Each node As TreeNode In aNodes
+            If CStr(node.Tag) = aTag Then Return node
+            Dim found As TreeNode = FindNode(node.Nodes, aTag)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function AddTemplateBatch(ByVal aForm As FormConfig) As TreeNode
+        aForm.TreeView1.SelectedNode = FindNode(aForm.TreeView1.Nodes, "BatchListType")
+        Assert.Empty(Answer(Sub() aForm.btnBatchListAddBatch.PerformClick()))
+        Return FindNode(aForm.TreeView1.Nodes, "BatchType")
+    End Function
+
+    Private Shared Function Tags(ByVal aNode As TreeNode) As String()
+        Return aNode.Nodes.Cast(Of TreeNode).Select(Function(n) CStr(n.Tag)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub FirstStartBuildsTheDefaultTree()
+        Dim form As FormConfig = Start(NewFolder())
+        Dim home As TreeNode = form.TreeView1.Nodes(0)
+        Assert.Equal(1, form.TreeView1.Nodes.Count)
+        Assert.Equal("共通設定", home.Text)
+        Assert.Equal({"スケジュール設定", "連番設定", "バッチ処理設定"}, home.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+        Assert.True(form.PanelHome.Visible)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TemplateBatchSavedWithOkStampsADocument()
+        Dim folder As String = NewFolder()
+        Dim form As FormConfig = Start(folder)
+        Dim batch As TreeNode = AddTemplateBatch(form)
+        ' Batch › Loop › OpenXdw › LoopXdwPage › PasteAnnoText, and the If beside the OpenXdw
+        Dim loopNode As TreeNode = batch.Nodes(0)
+        Assert.Equal({"LoopFileType"}, Tags(batch))
+        Assert.Equal({"OpenXdwType", "IfType"}, Tags(loopNode))
+        Assert.Equal({"PasteAnnoTextType"}, Tags(loopNode.Nodes(0).Nodes(0)))
+        Assert.Equal({"CloseXdwType"}, Tags(loopNode.Nodes(1).Nodes(0)))
+        form.TreeView1.SelectedNode = FindNode(batch.Nodes, "PasteAnnoTextType")
+        form.txtPasteAnnoTextFormat.Text = "承認済"
+        form.txtPasteAnnoTextX.Text = "30"
+        Assert.Empty(Answer(Sub() form.ButtonOK.PerformClick()))
+        Assert.Equal(DialogResult.OK, form.DialogResult)
+
+    End Sub
+
+    <Fact>
+    Public Sub CancelLeavesTheSettingsUnchanged()
+        Dim folder As String = NewFolder()
+        Start(folder).ButtonOK.PerformClick()
+        Dim form As FormConfig = Start(folder)
+        AddTemplateBatch(form)
+        form.ButtonCancel.PerformClick()
+        Dim config As New TreeDBClass(gIni.ProcIniFileName, 256)
+        Assert.True(config.ExistsOfPath("\Home\BatchList\"))
+        Assert.Equal(0, config.ThreadOfPath("\Home\BatchList\").Keys.Where(Function(k) config.ThreadOfPath("\Home\BatchList\").DataType(k) = TreeDBClass.eDataType.Thread).Count)
+    End Sub
+
+    <Fact>
+    Public Sub SharedSequenceFileChangedBehindTheFormIsKeptAtOk()
+        Dim folder As String = NewFolder()
+        Dim shareFile As String = Path.Combine(folder, "share.db")
+        Dim form As FormConfig = Start(folder)
+        form.TreeView1.SelectedNode = FindNode(form.TreeView1.Nodes, "SequentialNumberListType")
+        Assert.Empty(Answer(Sub() form.btnSequentialNumberListAddSequentialNumber.PerformClick()))
+        Dim name As String = form.TreeView1.SelectedNode.Text
+        form.chkSeqNumberShare.Checked = True
+        form.txtSeqNumberShareFilePath.Text = shareFile
+        form.txtSeqNumber.Text = "5"
+        Assert.Empty(Answer(Sub() form.ButtonOK.PerformClick()))
+
+        form = Start(folder)
+        Dim share As New TreeDBClass(shareFile, 256)
+        Assert.Equal("5", share.Thread("連番").Thread(name).DataValue("番号"))
+        share.BeginTransaction()
+        share.CreateThread("連番").CreateThread(name).AddData("9", "番号")
+        share.Commit()
+        share.Disconnect()
+        Dim messages As List(Of String) = Answer(Sub() form.ButtonOK.PerformClick())
+        Assert.Single(messages)
+        Assert.Contains("他のプロセス", messages(0))
+        Assert.Equal("9", New TreeDBClass(shareFile, 256).Thread("連番").Thread(name).DataValue("番号"))
+    End Sub
+
+    <Fact>
+    Public Sub AnnotationImportAddsAPasteStepPerAnnotation()
+        Dim folder As String = NewFolder()
+        Dim document As String = Path.Combine(folder, "source.xdw")
+        File.WriteAllText(document, StandInDocument)
+        Dim form As FormConfig = Start(folder)
+        Dim pageLoop As TreeNode = FindNode(AddTemplateBatch(form).Nodes, "LoopXdwPageType")
+        form.TreeView1.SelectedNode = pageLoop
+        Dim item As ToolStripItem = FindMenuItem(form.TreeView1.ContextMenuStrip.Items, "AnnotationImport")
+        Dim messages As List(Of String) = Answer(Sub() item.PerformClick(),
+            Sub(dialog)
+                With DirectCast(dialog, FormAnnoImport)
+                    .txtFileName.Text = document
+                    .btnOK.PerformClick()
+                End With
+            End Sub)
+        Assert.Empty(messages)
+        Assert.Equal({"PasteAnnoTextType", "PasteAnnoTextType", "PasteAnnoRectType", "PasteAnnoStraightLineType"}, Tags(pageLoop))
+        form.TreeView1.SelectedNode = pageLoop.Nodes(2)
+        Assert.Equal("{%XDW_GET(PageLoopCount)}", form.txtPasteAnnoRectPage.Text)
+    End Sub
+
+    Private Shared Function FindMenuItem(ByVal aItems As ToolStripItemCollection, ByVal aTag As String) As ToolStripItem
+        For Each item As ToolStripItem In aItems
+            If CStr(item.Tag) = aTag Then Return item
+            If TypeOf item Is ToolStripMenuItem Then
+                Dim found As ToolStripItem = FindMenuItem(DirectCast(item, ToolStripMenuItem).DropDownItems, aTag)
+                If found IsNot Nothing Then Return found
+            End If
+        Next
+        Return Nothing
+    End Function
+
+End Class

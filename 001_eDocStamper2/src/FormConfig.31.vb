@@ -48,12 +48,11 @@ Partial Public Class FormConfig
                 Case "DeleteBatch", "DeleteProc"
 
                     ' Remove the stored panel data while the node is still attached, since the key
-                    ' path is built from it. TreeView1.Nodes.Remove detaches the node from its
-                    ' parents.
+                    ' path is built from it. Remove detaches the node from its parent.
                     With mTreeCtrl
                         .RemovePanel(mSetting, .GetFullPathOfKey(mContextMenu.TreeNode))
                     End With
-                    TreeView1.Nodes.Remove(mContextMenu.TreeNode)
+                    mContextMenu.TreeNode.Remove()
                     Return
                 Case "AddFileMove"
                     ' index stays -1 here, so the move step is appended to the clicked node.

@@ -110,6 +110,9 @@ Public Class ConfigTests
         Assert.Equal({"PasteAnnoTextType"}, Tags(loopNode.Nodes(0).Nodes(0)))
         Assert.Equal({"CloseXdwType"}, Tags(loopNode.Nodes(1).Nodes(0)))
         form.TreeView1.SelectedNode = FindNode(batch.Nodes, "PasteAnnoTextType")
+        ' the macro menu, not Mono's own text box menu (held in context_menu), opens on a right-click
+        Assert.Null(GetType(Control).GetField("context_menu", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.txtPasteAnnoTextFormat))
+        Assert.NotNull(FindMenuItem(form.txtPasteAnnoTextFormat.ContextMenuStrip.Items, "{%DATE(yyyy/MM/dd)}"))
         form.txtPasteAnnoTextFormat.Text = "承認済"
         form.txtPasteAnnoTextX.Text = "30"
         Assert.Empty(Answer(Sub() form.ButtonOK.PerformClick()))

@@ -198,6 +198,9 @@ Partial Public Class FormConfig
 
             End Select
 
+            ' Mono's TextBox shows its own menu ahead of the macro menu until ContextMenu is cleared.
+            ClearTextBoxMenu(SplitContainer1.Panel2.Controls)
+
             'パネルをロードしたフラグをたてる
             Call mPanelLoadFlag.Add(vName, True)
 
@@ -206,6 +209,13 @@ Partial Public Class FormConfig
             ' Select, a panel that fails to build is attempted again on its next selection.
             Call ErrorMessage(ex)
         End Try
+    End Sub
+
+    Private Sub ClearTextBoxMenu(ByVal aControls As Control.ControlCollection)
+        For Each c As Control In aControls
+            If TypeOf c Is TextBox AndAlso c.ContextMenuStrip IsNot Nothing Then c.ContextMenu = Nothing
+            ClearTextBoxMenu(c.Controls)
+        Next
     End Sub
 
     '初期化処理

@@ -283,8 +283,8 @@ Public Class AppDataManagerClass
 
     End Sub
 
-    ' 論理型データを内部処理データとして登録
-    Public Sub AddBooleanByName(ByVal vName As String, ByVal vResult As Boolean, ByVal vType As enumObjectTypeByName)
+    ' 論理型データを内部処理データとして登録（種類を省くと処理結果）
+    Public Sub AddBooleanByName(ByVal vName As String, ByVal vResult As Boolean, Optional ByVal vType As enumObjectTypeByName = enumObjectTypeByName.ProcResult)
 
         With mDataByName
             Select Case vType

@@ -79,7 +79,7 @@ Public Class AppPasteImageAnnotationClass
     ''' Reads the X and Y text with macros expanded and hands the strings to the four-argument
     ''' SetPosition.
     ''' </summary>
-    Private Sub SetPosition(ByVal aDwPage As DocuWorksPage, _
+    Private Overloads Sub SetPosition(ByVal aDwPage As DocuWorksPage, _
                             ByVal aInitialData As DocuWorksAPI.XDW_AA_BITMAP_INITIAL_DATA)
         Dim x As String
         Dim y As String

@@ -134,7 +134,7 @@ Public Class AppPasteQrAnnotationClass
         aDwAnnotation.FitOnPage = inside
     End Sub
 
-    Private Sub SetPosition(ByVal aDwPage As DocuWorksPage, _
+    Private Overloads Sub SetPosition(ByVal aDwPage As DocuWorksPage, _
                             ByVal aInitialData As DocuWorksAPI.XDW_AA_BITMAP_INITIAL_DATA)
         Dim x As String
         Dim y As String

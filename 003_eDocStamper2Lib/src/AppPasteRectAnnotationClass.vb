@@ -132,7 +132,7 @@ Public Class AppPasteRectAnnotationClass
 	''' <summary>矩形作成時の配置座標を設定する</summary>
 	''' <param name="aDwPage">アノテーションを貼り付けるページオブジェクト</param>
 	''' <param name="aInitialData">矩形作成時の初期化情報オブジェクト</param>
-	Private Sub SetPosition(ByVal aDwPage As DocuWorksPage, ByVal aInitialData As XDW_AA_RECT_INITIAL_DATA)
+	Private Overloads Sub SetPosition(ByVal aDwPage As DocuWorksPage, ByVal aInitialData As XDW_AA_RECT_INITIAL_DATA)
      Dim lSelfData As TreeDBClass = mCurrent
      Dim lX As String = ParseMacro(lSelfData.Thread("txtPasteAnnoRectX").DataValue("Text"))
      Dim lY As String = ParseMacro(lSelfData.Thread("txtPasteAnnoRectY").DataValue("Text"))

@@ -120,7 +120,7 @@ Public Class AppPasteStraightLineAnnotationClass
 	''' <summary>直線作成時の配置座標を設定する</summary>
 	''' <param name="aDwPage">アノテーションを貼り付けるページオブジェクト</param>
 	''' <param name="aInitialData">直線作成時の初期化情報オブジェクト</param>
-	Private Sub SetPosition(ByVal aDwPage As DocuWorksPage, ByVal aInitialData As XDW_AA_STRAIGHTLINE_INITIAL_DATA)
+	Private Overloads Sub SetPosition(ByVal aDwPage As DocuWorksPage, ByVal aInitialData As XDW_AA_STRAIGHTLINE_INITIAL_DATA)
      Dim lSelfData As TreeDBClass = mCurrent
      Dim lX As String = ParseMacro(lSelfData.Thread("txtPasteAnnoStraightLineX").DataValue("Text"))
      Dim lY As String = ParseMacro(lSelfData.Thread("txtPasteAnnoStraightLineY").DataValue("Text"))
@@ -131,7 +131,7 @@ Public Class AppPasteStraightLineAnnotationClass
 	''' Reads the same X/Y settings as SetPosition and expands their macros again, then applies
 	''' them to the created annotation.
 	''' </summary>
-	Private Sub SetPositionAttribute(ByVal aDwPage As DocuWorksPage, ByVal aAnnotation As DocuWorksAnnotation)
+	Private Overloads Sub SetPositionAttribute(ByVal aDwPage As DocuWorksPage, ByVal aAnnotation As DocuWorksAnnotation)
      Dim lSelfData As TreeDBClass = mCurrent
      Dim lX As String = ParseMacro(lSelfData.Thread("txtPasteAnnoStraightLineX").DataValue("Text"))
      Dim lY As String = ParseMacro(lSelfData.Thread("txtPasteAnnoStraightLineY").DataValue("Text"))

@@ -146,7 +146,7 @@ End Sub
   ''' <summary>
   ''' Only X and Y are taken from the settings; both are macro-expanded before use.
   ''' </summary>
-  Private Sub SetPosition(ByVal aDwPage As DocuWorksPage, ByVal aInitialData As XDW_AA_TEXT_INITIAL_DATA)
+  Private Overloads Sub SetPosition(ByVal aDwPage As DocuWorksPage, ByVal aInitialData As XDW_AA_TEXT_INITIAL_DATA)
     Dim lSelfData As TreeDBClass = mCurrent
     Dim lX As String = ParseMacro(lSelfData.Thread("txtPasteAnnoTextX").DataValue("Text"))
     Dim lY As String = ParseMacro(lSelfData.Thread("txtPasteAnnoTextY").DataValue("Text"))

@@ -43,14 +43,17 @@ Public Class EngineTests
         wNode.AddData("Node", "ThreadType")
         wNode.AddData(vText, "Text")
         wNode.AddData(vTag, "Tag")
-        Dim wSettings As TreeDBClass = wNode.CreateThread(vTag)
+        Controls(wNode.CreateThread(vTag), vControls)
+        Return wNode
+    End Function
+
+    Private Shared Sub Controls(vSettings As TreeDBClass, ParamArray vControls() As String)
         For Each wControl As String In vControls
             Dim wName As String = wControl.Substring(0, wControl.IndexOf("="c))
             Dim wKey As String = If(wName.StartsWith("txt"), "Text", If(wName.StartsWith("cbo"), "SelectedValue", "Checked"))
-            wSettings.CreateThread(wName).AddData(wControl.Substring(wName.Length + 1), wKey)
+            vSettings.CreateThread(wName).AddData(wControl.Substring(wName.Length + 1), wKey)
         Next
-        Return wNode
-    End Function
+    End Sub
 
     ''' <summary>Puts the files in the file list as the plug-in does and runs the batch.</summary>
     Private Sub Run(ParamArray vFiles() As String)
@@ -118,6 +121,74 @@ Public Class EngineTests
         Assert.Equal("テキスト", wText.Attribute("type").Value)
         Assert.Equal("承認 3", Attr(wText, "Text"))
         Assert.Equal({"右上", "20", "10", "16711680", "True"}, {Attr(wText, "Origin"), Attr(wText, "X"), Attr(wText, "Y"), Attr(wText, "ForeColor"), Attr(wText, "Hold")})
+    End Sub
+
+    ''' <summary>QR, image, rectangle and line pasted on page 1 from their base points, then saved.</summary>
+    <Fact>
+    Public Sub PasteQrImageRectangleAndLine()
+        Dim wFile As String = Xdw("b.xdw", 2)
+        Dim wImage As String = Path.Combine(mDir, "stamp.bmp")
+        Using wBitmap As New System.Drawing.Bitmap(20, 10)
+            wBitmap.Save(wImage, System.Drawing.Imaging.ImageFormat.Bmp)
+        End Using
+        Dim wOpen As TreeDBClass = Node(mBatch, "OpenXdw", "OpenXdwType", "文書", "txtOpenXdwInputFile=" & wFile, "cboOpenXdwOpenMode=ReadWrite")
+        Node(wOpen, "Qr", "PasteAnnoQrType", "QR", "cboPasteAnnoQrOpenReference=文書", "txtPasteAnnoQrPage=1", "txtPasteAnnoQrText=No.{%LEN(12345)}",
+             "txtPasteAnnoQrCellSize=3", "cboPasteAnnoQrLevel=M", "txtPasteAnnoQrMargin=", "txtPasteAnnoQrDpi=", "txtPasteAnnoQrX=5", "txtPasteAnnoQrY=5",
+             "cboPasteAnnoQrBasePoint=右下", "chkPasteAnnoQrHold=False", "chkPasteAnnoQrInside=True")
+        Node(wOpen, "Image", "PasteAnnoImageType", "画像", "cboPasteAnnoImageOpenReference=文書", "txtPasteAnnoImagePage=1", "txtPasteAnnoImageFile=" & wImage,
+             "txtPasteAnnoImageX=30", "txtPasteAnnoImageY=40", "cboPasteAnnoImageBasePoint=左上", "chkPasteAnnoImageHold=False", "chkPasteAnnoImageInside=True")
+        Node(wOpen, "Rect", "PasteAnnoRectType", "矩形", "cboPasteAnnoRectOpenReference=文書", "txtPasteAnnoRectPage=1", "txtPasteAnnoRectX=10", "txtPasteAnnoRectY=20",
+             "txtPasteAnnoRectWidth=40", "txtPasteAnnoRectHeight=15", "cboPasteAnnoRectBasePoint=左下", "chkPasteAnnoRectHold=True", "chkPasteAnnoRectFill=True",
+             "cboPasteAnnoRectFillColor=255", "chkPasteAnnoRectFillTransparent=False", "chkPasteAnnoRectBorder=False", "chkPasteAnnoRectInside=True")
+        Node(wOpen, "Line", "PasteAnnoStraightLineType", "直線", "cboPasteAnnoStraightLineOpenReference=文書", "txtPasteAnnoStraightLinePage=1",
+             "txtPasteAnnoStraightLineX=15", "txtPasteAnnoStraightLineY=50", "txtPasteAnnoStraightLineHorVec=100", "txtPasteAnnoStraightLineVerVec=0",
+             "cboPasteAnnoStraightLineBasePoint=右上", "chkPasteAnnoStraightLineHold=False", "txtPasteAnnoStraightLineBorderWidth=2",
+             "cboPasteAnnoStraightLineBorderColor=0", "chkPasteAnnoStraightLineBorderTransparent=False", "cboPasteAnnoStraightLineBorderType=1",
+             "cboPasteAnnoStraightLineArrowheadType=2", "cboPasteAnnoStraightLineArrowheadStyle=0", "chkPasteAnnoStraightLineInside=True")
+        Node(wOpen, "CloseXdw", "CloseXdwType", "閉じる", "cboCloseXdwOpenReference=文書", "cboCloseXdwSaveFile=Save")
+
+        Run(wFile)
+
+        Assert.Empty(Errors())
+        Assert.Empty(Annotations(wFile, 2))
+        Dim wPage As List(Of XElement) = Annotations(wFile, 1)
+        Assert.Equal({"ビットマップ", "ビットマップ", "矩形", "直線"}, wPage.Select(Function(a) a.Attribute("type").Value))
+        Assert.Equal({"右下", "5", "5"}, {Attr(wPage(0), "Origin"), Attr(wPage(0), "X"), Attr(wPage(0), "Y")})
+        Assert.Equal({"左上", "30", "40"}, {Attr(wPage(1), "Origin"), Attr(wPage(1), "X"), Attr(wPage(1), "Y")})
+        Assert.Equal({"左下", "10", "20", "40", "15", "True", "16711680", "False", "True"},
+                     {"Origin", "X", "Y", "Width", "Height", "FillStyle", "FillColor", "BorderStyle", "Hold"}.Select(Function(n) Attr(wPage(2), n)))
+        Assert.Equal({"右上", "15", "50", "100", "2", "1", "2"},
+                     {"Origin", "X", "Y", "HorVec", "BorderWidth", "BorderType", "ArrowheadType"}.Select(Function(n) Attr(wPage(3), n)))
+        Assert.Empty(Directory.GetFiles(Path.Combine(mDir, "temp", "bmp")))
+    End Sub
+
+    ''' <summary>
+    ''' A file loop sorted by name, descending, stopping after two files: each file is copied with a
+    ''' numbered name where the target exists, copied again under a new name over an existing
+    ''' file, and then deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyMoveAndDeleteFilesInASortedLoop()
+        Dim wIn As String = Directory.CreateDirectory(Path.Combine(mDir, "in")).FullName
+        Dim wOut As String = Directory.CreateDirectory(Path.Combine(mDir, "out")).FullName
+        For Each wName As String In {"a.txt", "b.txt", "c.txt"}
+            File.WriteAllText(Path.Combine(wIn, wName), wName)
+        Next
+        File.WriteAllText(Path.Combine(wOut, "b.txt"), "old")
+        File.WriteAllText(Path.Combine(wOut, "c_1.txt"), "old")
+        Dim wLoop As TreeDBClass = Node(mBatch, "LoopFile", "LoopFileType", "繰り返し", "chkLoopFileErrCatch=False", "chkLoopFileSort=True",
+                                        "cboLoopFileSortTarget=File", "cboLoopFileSortOrder=Descending", "txtLoopFileUntil={%IF({%GET(FileLoopCount)}>2,True,False)}")
+        Node(wLoop, "Copy", "FileCopyType", "コピー", "txtMoveCopyFolderTo=" & wOut, "chkMoveCopyRename=False", "cboMoveCopyOverlap=AddSeqNo")
+        Node(wLoop, "Rename", "FileCopyType", "名前を変えてコピー", "txtMoveCopyFolderTo=" & wOut, "chkMoveCopyRename=True",
+             "txtMoveCopyRename={%GET(FileNameWithoutExtension)}_{%GET(FileLoopCount)}.txt", "cboMoveCopyOverlap=OverWrite")
+        Node(wLoop, "Delete", "DeleteFileType", "削除")
+
+        Run(Path.Combine(wIn, "a.txt"), Path.Combine(wIn, "b.txt"), Path.Combine(wIn, "c.txt"))
+
+        Assert.Empty(Errors())
+        Assert.Equal({"b.txt", "b_0001.txt", "b_2.txt", "c.txt", "c_1.txt"}, Directory.GetFiles(wOut).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
+        Assert.Equal({"old", "b.txt", "c.txt"}, {"b.txt", "b_0001.txt", "c_1.txt"}.Select(Function(f) File.ReadAllText(Path.Combine(wOut, f))))
+        Assert.Equal({"a.txt"}, Directory.GetFiles(wIn).Select(Function(f) Path.GetFileName(f)))
     End Sub
 
 End Class

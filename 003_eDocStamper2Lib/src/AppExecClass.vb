@@ -580,7 +580,7 @@ Public Class AppExecClass
     Public Function CreateTempFolder(aFolderName As String) As String
         ' The temp folder sits beside the proc ini file, e.g. C:\App\proc.ini with "marge_xdw"
         ' gives C:\App\temp\marge_xdw. CreateDirectory also creates the temp folder if needed.
-        Dim wFolder As String = System.IO.Path.Combine(Path.GetDirectoryName(mAppIni.ProcIniFileName) & "\temp\", aFolderName)
+        Dim wFolder As String = System.IO.Path.Combine(Path.GetDirectoryName(mAppIni.ProcIniFileName), "temp", aFolderName)
         If Directory.Exists(wFolder) = False Then
             Directory.CreateDirectory(wFolder)
         End If

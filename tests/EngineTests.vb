@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Threading.Tasks
 Imports System.Xml.Linq
 Imports eDocStamper2Lib
 Imports Xunit
@@ -57,6 +58,10 @@ Public Class EngineTests
 
     ''' <summary>Puts the files in the file list as the plug-in does and runs the batch.</summary>
     Private Sub Run(ParamArray vFiles() As String)
+        RunBatch("バッチ", vFiles)
+    End Sub
+
+    Private Sub RunBatch(vBatchName As String, ParamArray vFiles() As String)
         Dim wDb As String = Path.Combine(mDir, "list.db")
         Dim wList As New AppFileListClass(wDb)
         wList.BeginTransaction()
@@ -65,7 +70,7 @@ Public Class EngineTests
         Next
         wList.Commit()
         wList.DisConnect()
-        Using wExec As New AppExecClass("バッチ", "", mMsg, wDb, mConfig, New AppIniFileClass With {.ProcIniFileName = Path.Combine(mDir, "proc.ini")})
+        Using wExec As New AppExecClass(vBatchName, "", mMsg, wDb, mConfig, New AppIniFileClass With {.ProcIniFileName = Path.Combine(mDir, "proc.ini")})
             wExec.Exec(vFiles.Length)
         End Using
     End Sub
@@ -189,6 +194,146 @@ Public Class EngineTests
         Assert.Equal({"b.txt", "b_0001.txt", "b_2.txt", "c.txt", "c_1.txt"}, Directory.GetFiles(wOut).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
         Assert.Equal({"old", "b.txt", "c.txt"}, {"b.txt", "b_0001.txt", "c_1.txt"}.Select(Function(f) File.ReadAllText(Path.Combine(wOut, f))))
         Assert.Equal({"a.txt"}, Directory.GetFiles(wIn).Select(Function(f) Path.GetFileName(f)))
+    End Sub
+
+    ''' <summary>
+    ''' Pastes, closes without saving, re-documents (annotations burned in) and images the file
+    ''' with a given resolution.
+    ''' </summary>
+    <Fact>
+    Public Sub CloseWithoutSavingThenPrintAndImage()
+        Dim wFile As String = Xdw("c.xdw", 1)
+        Dim wOpen As TreeDBClass = Node(mBatch, "OpenXdw", "OpenXdwType", "文書", "txtOpenXdwInputFile=" & wFile, "cboOpenXdwOpenMode=ReadWrite")
+        Node(wOpen, "Rect", "PasteAnnoRectType", "矩形", "cboPasteAnnoRectOpenReference=文書", "txtPasteAnnoRectPage=1", "txtPasteAnnoRectX=1", "txtPasteAnnoRectY=1",
+             "txtPasteAnnoRectWidth=5", "txtPasteAnnoRectHeight=5", "cboPasteAnnoRectBasePoint=左上", "chkPasteAnnoRectHold=False",
+             "chkPasteAnnoRectFill=False", "chkPasteAnnoRectBorder=True", "cboPasteAnnoRectBorderColor=0", "txtPasteAnnoRectBorderWidth=", "chkPasteAnnoRectInside=True")
+        Node(mBatch, "CloseXdw", "CloseXdwType", "閉じる", "cboCloseXdwOpenReference=文書", "cboCloseXdwSaveFile=NotSave")
+        Node(mBatch, "Print", "PrintXdwType", "再DocuWorks化", "txtPrintXdwInputFile=" & wFile)
+        Node(mBatch, "Imaging", "ImagingXdwType", "イメージ化", "txtImagingXdwInputFile=" & wFile, "cboImagingXdwColorForAppXdw=0",
+             "cboImagingXdwDpiTypeForAppXdw=指定する", "txtImagingXdwDpiForAppXdw=200", "cboImagingXdwColorForImageXdw=1",
+             "cboImagingXdwDpiTypeForImageXdw=", "txtImagingXdwDpiForImageXdw=")
+
+        Run(wFile)
+
+        Assert.Empty(Errors())
+        Dim wXml As XElement = XElement.Load(wFile)
+        Assert.Empty(wXml.Descendants("annotation"))
+        Assert.Equal({"ReDocument", "ImagedDocument"}, wXml.Elements("history").Select(Function(h) h.Attribute("operation").Value))
+        Assert.Equal({"image", "200", "0"}, {"pageType", "horRes", "color"}.Select(Function(n) wXml.Element("page").Attribute(n).Value))
+    End Sub
+
+    ''' <summary>
+    ''' A macro step writes through the batch's own cyclic log and, in a second batch, through
+    ''' the common log of the day; errors also go to the error log files.
+    ''' </summary>
+    <Fact>
+    Public Sub MacroStepWritesTheBatchAndCommonLogFiles()
+        Dim wBatchLog As String = Path.Combine(mDir, "batch.log")
+        Dim wCommonLog As String = Path.Combine(mDir, "common.log")
+        Controls(mBatch.Thread("BatchType"), "cboBatchLog=OutLog", "txtBatchLogFile=" & wBatchLog, "txtBatchErrLogFile=" & Path.Combine(mDir, "batcherr.log"),
+                 "rdoBatchLogAppend=False", "txtBatchLogCyclicMax=100")
+        Node(mBatch, "Macro", "MacroType", "マクロ", "txtMacroSource={%WRITE_LOG(hello {%LEN(abc)})}{%WRITE_ERROR_LOG(bad)}")
+        Dim wFile As String = Xdw("e.xdw", 1)
+        Run(wFile)
+        Controls(mConfig.Thread("Home").CreateThread("HomeType"), "txtCommonLogFile=" & wCommonLog, "txtCommonErrLogFile=", "rdoCommonLogAppend=True", "cboCommonLogAppendType=Day")
+        Dim wCommon As TreeDBClass = Node(mConfig.Thread("Home").Thread("BatchList"), "Batch2", "BatchType", "バッチ2", "cboBatchLog=Common")
+        Node(wCommon, "Macro", "MacroType", "マクロ", "txtMacroSource={%WRITE_LOG(common)}")
+        RunBatch("バッチ2", wFile)
+
+        Dim wLines As String = File.ReadAllText(wBatchLog)
+        Assert.Contains("バッチ:開始", wLines)
+        Assert.Contains("WRITE_LOGマクロ : hello 3", wLines)
+        Assert.Contains("WRITE_ERROR_LOGマクロ : bad", File.ReadAllText(Path.Combine(mDir, "batcherr.log")))
+        Assert.DoesNotContain("bad", File.ReadAllText(wBatchLog).Replace("WRITE_ERROR_LOGマクロ : bad", ""))
+        Dim wCommonLines As String = File.ReadAllText(Path.Combine(mDir, "common_" & Date.Now.ToString("yyyyMMdd") & ".log"))
+        Assert.Contains("WRITE_LOGマクロ : common", wCommonLines)
+        Assert.Contains("バッチ2:終了", wCommonLines)
+    End Sub
+
+    ''' <summary>A mail step sends through the server named in the mail server list, with LOGIN.</summary>
+    <Fact>
+    Public Sub SendMailThroughTheListedServer()
+        Dim wListener As New TcpListener(IPAddress.Loopback, 0)
+        wListener.Start()
+        Dim wReceived As New List(Of String)
+        Dim wServer As Task = Task.Run(Sub() Smtp(wListener, wReceived))
+        Node(mConfig.Thread("Home").CreateThread("MailServerList"), "Server", "MailServerType", "社内", "txtMailServerSmtpServer=127.0.0.1",
+             "txtMailServerSmtpPort=" & CType(wListener.LocalEndpoint, IPEndPoint).Port, "cboMailServerSecureType=None", "chkMailServerSmtpAuth=True",
+             "cboMailServerSmtpAuthMode=Login", "txtMailServerSmtpAuthUser=user",
+             "txtMailServerSmtpAuthPassword=" & CryptRc4Class.Byte2Hex(CryptRc4Class.Crypt("secret", AppSendMailClass.SMTP_PASS)))
+        Node(mBatch, "Mail", "SendMailType", "メール", "cboSendMailSmtpServer=社内", "txtSendMailFrom=from@example.com", "txtSendMailTo=to@example.com",
+             "txtSendMailCc=cc@example.com", "txtSendMailBcc=", "txtSendMailSubject=Done {%LEN(abcd)}", "txtSendMailBody=All stamped.")
+
+        Run(Xdw("f.xdw", 1))
+
+        Assert.True(wServer.Wait(10000))
+        Assert.Empty(Errors())
+        For Each wLine As String In {"dXNlcg==", "c2VjcmV0", "MAIL FROM:<from@example.com>", "RCPT TO:<to@example.com>", "RCPT TO:<cc@example.com>", "Subject: Done 4", "All stamped."}
+            Assert.Contains(wLine, wReceived)
+        Next
+    End Sub
+
+    ''' <summary>Serves one SMTP connection (AUTH LOGIN) and keeps every line the client sends.</summary>
+    Private Shared Sub Smtp(vListener As TcpListener, vReceived As List(Of String))
+        Using wClient As TcpClient = vListener.AcceptTcpClient()
+            Dim wReader As New StreamReader(wClient.GetStream())
+            Dim wWriter As New StreamWriter(wClient.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+            wWriter.WriteLine("220 localhost")
+            Dim wState As String = ""
+            Do
+                Dim wLine As String = wReader.ReadLine()
+                vReceived.Add(wLine)
+                If wState = "DATA" Then
+                    If wLine = "." Then wState = "" : wWriter.WriteLine("250 ok")
+                ElseIf wState = "USER" OrElse wLine.StartsWith("AUTH LOGIN ") Then
+                    wState = "PASS" : wWriter.WriteLine("334 UGFzc3dvcmQ6")
+                ElseIf wState = "PASS" Then
+                    wState = "" : wWriter.WriteLine("235 ok")
+                ElseIf wLine.StartsWith("EHLO") Then
+                    wWriter.WriteLine("250-localhost" & vbCrLf & "250 AUTH LOGIN")
+                ElseIf wLine = "AUTH LOGIN" Then
+                    wState = "USER" : wWriter.WriteLine("334 VXNlcm5hbWU6")
+                ElseIf wLine = "DATA" Then
+                    wState = "DATA" : wWriter.WriteLine("354 go")
+                ElseIf wLine = "QUIT" Then
+                    wWriter.WriteLine("221 bye")
+                    Exit Do
+                Else
+                    wWriter.WriteLine("250 ok")
+                End If
+            Loop
+        End Using
+        vListener.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' An AppException in a step is logged and counted and the next step runs; the If step sees
+    ''' the count; a text paste whose text comes out empty reports it and leaves no annotation.
+    ''' </summary>
+    <Fact>
+    Public Sub ErrorsAreLoggedAndTheNextStepsRun()
+        Dim wFile As String = Xdw("d.xdw", 1)
+        Node(mBatch, "Delete", "DeleteFileType", "削除")
+        Dim wIf As TreeDBClass = Node(mBatch, "If", "IfType", "エラー判定", "rdoIfError=True", "cboIfErrorCount=1")
+        Node(Node(wIf, "IfThen", "IfThenType", "はい"), "Macro", "MacroType", "マクロ", "txtMacroSource={%WRITE_LOG(エラーあり)}")
+        Node(wIf, "IfElse", "IfElseType", "いいえ")
+        Dim wOpen As TreeDBClass = Node(mBatch, "OpenXdw", "OpenXdwType", "文書", "txtOpenXdwInputFile=" & wFile, "cboOpenXdwOpenMode=ReadWrite")
+        Node(wOpen, "PasteAnnoText", "PasteAnnoTextType", "テキスト貼り付け", "cboPasteAnnoTextOpenReference=文書", "txtPasteAnnoTextPage=1",
+             "txtPasteAnnoTextX=20", "txtPasteAnnoTextY=10", "cboPasteAnnoTextBasePoint=左上", "cboPasteAnnoTextForeColor=0", "cboPasteAnnoTextBackColor=65793",
+             "chkPasteAnnoTextWordWrap=False", "cboPasteAnnoTextDirection=0", "chkPasteAnnoTextHold=False", "chkPasteAnnoTextInside=True",
+             "txtPasteAnnoTextFormat={%TRIM( )}")
+        Node(mBatch, "CloseXdw", "CloseXdwType", "閉じる", "cboCloseXdwOpenReference=文書", "cboCloseXdwSaveFile=Save")
+
+        Run(wFile)
+
+        Dim wErrors As List(Of String) = Errors()
+        Assert.Equal(3, wErrors.Count)
+        Assert.Contains("GETマクロのFullPathFileNameはファイルの繰り返しの中で使用してください。 処理名[削除]", wErrors(0))
+        Assert.Contains("貼り付けるテキストが空文字です。", wErrors(1))
+        Assert.Contains("処理の一部でエラーが発生しました。", wErrors(2))
+        Assert.Contains("正常:WRITE_LOGマクロ : エラーあり", mLines)
+        Assert.Contains("正常:XDW文書クローズ(文書)", mLines)
+        Assert.Empty(Annotations(wFile, 1))
     End Sub
 
 End Class

@@ -58,8 +58,7 @@ Public Class AppPasteImageAnnotationClass
             PasteAnnotationException(ex, annotation)
         End Try
 
-        ' Reached after the Try block or after PasteAnnotationException returns, so success is
-        ' reported unless that call throws.
+        ' Reached only when the paste succeeded: PasteAnnotationException always throws.
         mMsg.MessageOut("DW 画像貼り付け[" & ProcName & "] 画像を貼り付けました。")
         mData.AddBooleanByName(ProcName, True, AppDataManagerClass.enumObjectTypeByName.ProcResult)
 

@@ -119,8 +119,7 @@ Public Class AppPasteQrAnnotationClass
         End Try
 
         mMsg.MessageOut("DW QRコード貼り付け[" & ProcName & "] QRコードを貼り付けました。")
-        ' Reached after the Try block or after PasteAnnotationException returns, so success is
-        ' reported unless that call throws.
+        ' Reached only when the paste succeeded: PasteAnnotationException always throws.
         mData.AddBooleanByName(ProcName, True, AppDataManagerClass.enumObjectTypeByName.ProcResult)
 
     End Sub

@@ -64,8 +64,7 @@ Public Class AppPasteRectAnnotationClass
        PasteAnnotationException(ex, lDwAnnotation)
      End Try
 
-		' These lines follow the Try block, so they run only when PasteAnnotationException
-		' returns instead of throwing.
+		' Reached only when the paste succeeded: PasteAnnotationException always throws.
 		mMsg.MessageOut("DW 矩形貼り付け[" & ProcName & "] 矩形を貼り付けました。", "正常", "")
 		mData.AddBooleanByName(ProcName, True)
 	End Sub

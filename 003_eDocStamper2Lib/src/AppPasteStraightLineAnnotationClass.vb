@@ -60,8 +60,7 @@ Public Class AppPasteStraightLineAnnotationClass
        PasteAnnotationException(ex, lDwAnnotation)
      End Try
 
-		' Reached only when PasteAnnotationException returns instead of throwing, since these
-		' lines follow the Try block.
+		' Reached only when the paste succeeded: PasteAnnotationException always throws.
 		mMsg.MessageOut("DW 直線貼り付け[" & ProcName & "] 直線を貼り付けました。", "正常", "")
 		mData.AddBooleanByName(ProcName, True)
 

@@ -57,7 +57,7 @@ Public Overrides Sub Exec()
       PasteAnnotationException(ex, lDwAnnotation)
     End Try
 
-    ' Reached only when PasteAnnotationException returns instead of throwing.
+    ' Reached only when the paste succeeded: PasteAnnotationException always throws.
     mMsg.MessageOut("DWテキスト貼り付け[" & ProcName & "] テキストを貼り付けました。", "正常", "")
     mData.AddBooleanByName(ProcName, True)
   End Sub

@@ -48,7 +48,7 @@ Public Class MacroTests
         ' 10 > 9 as numbers, "10" < "9" as text
         Assert.Equal("long", Parse("{%IF({%LEN(abcdefghij)}>9,long,short)}"))
         Assert.Equal("yes", Parse("{%IF(10a<9a,yes,no)}"))
-        Assert.Equal("no", Parse("{%IF(abc!=abc,yes,no)}"))
+        Assert.Equal("no", Parse("{%IF(abc != abc,yes,no)}"))
         Assert.Equal("ok", Parse("{%IF(1=2,{%RAISE_ERROR(x)},ok)}"))
         Assert.Throws(Of AppException)(Function() Parse("{%IF(123456789=1,a,b)}"))
     End Sub

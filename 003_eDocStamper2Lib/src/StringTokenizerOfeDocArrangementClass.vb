@@ -142,6 +142,13 @@ Public Class StringTokenizerOfeDocArrangementClass
             End If
         End If
 
+        ' A comparison operator takes the spaces around it, which the parser trims.
+        Dim wOperator As String = System.Text.RegularExpressions.Regex.Match(mText.Substring(mIndex), "^ *(<=|=<|>=|=>|!=|=|<|>) *").Value
+        If wOperator <> "" Then
+            mIndex += wOperator.Length
+            Return NewToken(wOperator, mSymbolDefs(Array.IndexOf(mSymbols, wOperator.Trim())))
+        End If
+
         Dim wSymbol As Integer = FindSymbol(mIndex)
         If wSymbol >= 0 Then
             mIndex += mSymbols(wSymbol).Length

@@ -7,10 +7,8 @@ Imports Xunit
 
 ''' <summary>
 ''' The configuration program (001) driven through the window its start creates. Each test keeps
-''' its settings files in its own folder (XDG_CONFIG_HOME, where SetIniFile puts them). They run
-''' alone: the variable is the whole process's, and Mono's Windows Forms is not thread-safe.
+''' its settings files in its own folder (XDG_CONFIG_HOME, where SetIniFile puts them).
 ''' </summary>
-<Collection("ConfigTests")>
 Public Class ConfigTests
 
     ' One stand-in document page with a text, a rectangle and a line annotation.
@@ -181,10 +179,6 @@ Public Class ConfigTests
         form.TreeView1.SelectedNode = pageLoop.Nodes(2)
         Assert.Equal("{%XDW_GET(PageLoopCount)}", form.txtPasteAnnoRectPage.Text)
     End Sub
-
-    <CollectionDefinition("ConfigTests", DisableParallelization:=True)>
-    Public Class Alone
-    End Class
 
     Private Shared Function FindMenuItem(ByVal aItems As ToolStripItemCollection, ByVal aTag As String) As ToolStripItem
         For Each item As ToolStripItem In aItems

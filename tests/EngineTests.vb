@@ -110,11 +110,15 @@ Public Class EngineTests
         Node(wPages, "If", "IfType", "2ページ目", "rdoIfError=False", "txtIfCondition={%IF({%XDW_GET(PageLoopCount)}=2,True,False)}")
         Node(wPages.Thread("If"), "IfThen", "IfThenType", "はい")
         Node(wPages.Thread("If"), "IfElse", "IfElseType", "いいえ")
-        Node(wPages.Thread("If").Thread("IfThen"), "PasteAnnoText", "PasteAnnoTextType", "テキスト貼り付け",
+        Dim wPaste As TreeDBClass = Node(wPages.Thread("If").Thread("IfThen"), "PasteAnnoText", "PasteAnnoTextType", "テキスト貼り付け",
              "cboPasteAnnoTextOpenReference=文書", "txtPasteAnnoTextPage={%XDW_GET(PageLoopCount)}", "txtPasteAnnoTextX=20", "txtPasteAnnoTextY=10",
              "cboPasteAnnoTextBasePoint=右上", "cboPasteAnnoTextForeColor=255", "cboPasteAnnoTextBackColor=65793", "chkPasteAnnoTextWordWrap=False",
              "cboPasteAnnoTextDirection=0", "txtPasteAnnoTextOrientation=", "chkPasteAnnoTextHold=True", "chkPasteAnnoTextInside=True",
              "txtPasteAnnoTextFormat=承認 {%LEN(abc)}")
+        Dim wFont As TreeDBClass = wPaste.Thread("PasteAnnoTextType").CreateThread("livPasteAnnoTextFont").CreateThread("ListViewItem")
+        For Each wRow As String In {"フォント名=ゴシック", "フォントサイズ=18", "太字=True", "斜体=False", "取り消し線=False", "下線=False", "文字セット=128"}
+            wFont.CreateThread(wRow.Split("="c)(0)).CreateThread("SubItem").AddData(wRow.Split("="c)(1), "Value")
+        Next
         Node(wLoop, "CloseXdw", "CloseXdwType", "閉じる", "cboCloseXdwOpenReference=文書", "cboCloseXdwSaveFile=Save")
 
         Run(wFile)
@@ -125,7 +129,8 @@ Public Class EngineTests
         Dim wText As XElement = Annotations(wFile, 2).Single()
         Assert.Equal("テキスト", wText.Attribute("type").Value)
         Assert.Equal("承認 3", Attr(wText, "Text"))
-        Assert.Equal({"右上", "20", "10", "16711680", "True"}, {Attr(wText, "Origin"), Attr(wText, "X"), Attr(wText, "Y"), Attr(wText, "ForeColor"), Attr(wText, "Hold")})
+        Assert.Equal({"右上", "20", "10", "16711680", "True", "ゴシック", "18", "True"},
+                     {"Origin", "X", "Y", "ForeColor", "Hold", "FontName", "FontSize", "FontStyleBold"}.Select(Function(n) Attr(wText, n)))
     End Sub
 
     ''' <summary>QR, image, rectangle and line pasted on page 1 from their base points, then saved.</summary>

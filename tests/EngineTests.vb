@@ -173,9 +173,9 @@ Public Class EngineTests
     End Sub
 
     ''' <summary>
-    ''' A file loop sorted by name, descending, stopping after two files: each file is copied with a
-    ''' numbered name where the target exists, copied again under a new name over an existing
-    ''' file, and then deleted.
+    ''' A file loop sorted by name, descending, stopping after two files: each file is copied under
+    ''' a new name over an existing file, then c.txt is deleted and the other moved with a numbered
+    ''' name, since the target exists.
     ''' </summary>
     <Fact>
     Public Sub CopyMoveAndDeleteFilesInASortedLoop()
@@ -188,16 +188,17 @@ Public Class EngineTests
         File.WriteAllText(Path.Combine(wOut, "c_1.txt"), "old")
         Dim wLoop As TreeDBClass = Node(mBatch, "LoopFile", "LoopFileType", "繰り返し", "chkLoopFileErrCatch=False", "chkLoopFileSort=True",
                                         "cboLoopFileSortTarget=File", "cboLoopFileSortOrder=Descending", "txtLoopFileUntil={%IF({%GET(FileLoopCount)}>2,True,False)}")
-        Node(wLoop, "Copy", "FileCopyType", "コピー", "txtMoveCopyFolderTo=" & wOut, "chkMoveCopyRename=False", "cboMoveCopyOverlap=AddSeqNo")
-        Node(wLoop, "Rename", "FileCopyType", "名前を変えてコピー", "txtMoveCopyFolderTo=" & wOut, "chkMoveCopyRename=True",
+        Node(wLoop, "Copy", "FileCopyType", "名前を変えてコピー", "txtMoveCopyFolderTo=" & wOut, "chkMoveCopyRename=True",
              "txtMoveCopyRename={%GET(FileNameWithoutExtension)}_{%GET(FileLoopCount)}.txt", "cboMoveCopyOverlap=OverWrite")
-        Node(wLoop, "Delete", "DeleteFileType", "削除")
+        Dim wIf As TreeDBClass = Node(wLoop, "If", "IfType", "cか", "rdoIfError=False", "txtIfCondition={%IF({%GET(FileName)}=c.txt,True,False)}")
+        Node(Node(wIf, "IfThen", "IfThenType", "はい"), "Delete", "DeleteFileType", "削除")
+        Node(Node(wIf, "IfElse", "IfElseType", "いいえ"), "Move", "FileMoveType", "移動", "txtMoveCopyFolderTo=" & wOut, "chkMoveCopyRename=False", "cboMoveCopyOverlap=AddSeqNo")
 
         Run(Path.Combine(wIn, "a.txt"), Path.Combine(wIn, "b.txt"), Path.Combine(wIn, "c.txt"))
 
         Assert.Empty(Errors())
-        Assert.Equal({"b.txt", "b_0001.txt", "b_2.txt", "c.txt", "c_1.txt"}, Directory.GetFiles(wOut).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
-        Assert.Equal({"old", "b.txt", "c.txt"}, {"b.txt", "b_0001.txt", "c_1.txt"}.Select(Function(f) File.ReadAllText(Path.Combine(wOut, f))))
+        Assert.Equal({"b.txt", "b_0001.txt", "b_2.txt", "c_1.txt"}, Directory.GetFiles(wOut).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
+        Assert.Equal({"old", "b.txt", "b.txt", "c.txt"}, {"b.txt", "b_0001.txt", "b_2.txt", "c_1.txt"}.Select(Function(f) File.ReadAllText(Path.Combine(wOut, f))))
         Assert.Equal({"a.txt"}, Directory.GetFiles(wIn).Select(Function(f) Path.GetFileName(f)))
     End Sub
 

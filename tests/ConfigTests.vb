@@ -118,6 +118,25 @@ Public Class ConfigTests
         Assert.Empty(Answer(Sub() form.ButtonOK.PerformClick()))
         Assert.Equal(DialogResult.OK, form.DialogResult)
 
+        ' the batch as the command line and the plug-in run it, from the saved file
+        Dim config As New TreeDBClass(gIni.ProcIniFileName, 256)
+        File.WriteAllText(Path.Combine(folder, "doc.xdw"), StandInDocument)
+        Dim listFile As String = Path.Combine(folder, "filelist.db")
+        Dim list As New AppFileListClass(listFile)
+        list.BeginTransaction()
+        list.AddFileList("InputFileList", folder, "doc.xdw", "1")
+        list.Commit()
+        list.DisConnect()
+        Dim errors As New List(Of String)
+        Dim msg As New MessageControlClass
+        msg.RegisterObject("エラー", "test")
+        AddHandler msg.eMessageOut, Sub(aName, aControlName, aMessage) errors.Add(aMessage)
+        Using exec As New AppExecClass(batch.Text, "", msg, listFile, config, gIni)
+            exec.Exec(1)
+        End Using
+        Assert.Empty(errors)
+        Dim stamped As XElement = XElement.Load(Path.Combine(folder, "doc.xdw"))
+        Assert.Contains(stamped.Descendants("attribute"), Function(a) a.Value = "承認済")
     End Sub
 
     <Fact>

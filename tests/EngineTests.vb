@@ -39,7 +39,7 @@ Public Class EngineTests
     ''' Tag, one thread per control: "txt…=v" is saved as Text, "cbo…=v" as SelectedValue, and
     ''' "chk…=v" / "rdo…=v" as Checked.
     ''' </summary>
-    Private Shared Function Node(vParent As TreeDBClass, vKey As String, vTag As String, vText As String, ParamArray vControls() As String) As TreeDBClass
+    Friend Shared Function Node(vParent As TreeDBClass, vKey As String, vTag As String, vText As String, ParamArray vControls() As String) As TreeDBClass
         Dim wNode As TreeDBClass = vParent.CreateThread(vKey)
         wNode.AddData("Node", "ThreadType")
         wNode.AddData(vText, "Text")
@@ -86,11 +86,11 @@ Public Class EngineTests
         Return wPath
     End Function
 
-    Private Shared Function Annotations(vFile As String, vPage As Integer) As List(Of XElement)
+    Friend Shared Function Annotations(vFile As String, vPage As Integer) As List(Of XElement)
         Return XElement.Load(vFile).Elements("page")(vPage - 1).Elements("annotation").ToList()
     End Function
 
-    Private Shared Function Attr(vAnnotation As XElement, vName As String) As String
+    Friend Shared Function Attr(vAnnotation As XElement, vName As String) As String
         Return vAnnotation.Elements("attribute").First(Function(a) a.Attribute("name").Value = vName).Value
     End Function
 

@@ -7,9 +7,15 @@ Imports Xunit
 ''' settings folder (ApplicationData is $XDG_CONFIG_HOME under Mono).
 ''' </summary>
 Public Class CommandTests
+    Implements IDisposable
+
     Private ReadOnly mHome As String = Path.Combine(Path.GetTempPath(), "CommandTests_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly mSettings As String = Path.Combine(mHome, "BelvoRo", "eDocStamper2")
     Private mOutput As String
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(mHome, True)
+    End Sub
 
     Private Function Run(ParamArray aArgs() As String) As Integer
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eDocStamper2Command.exe")

@@ -10,8 +10,14 @@ Imports Xunit
 ''' process of its own). A driver hooked into that domain clicks through the forms it shows.
 ''' </summary>
 Public Class PluginTests
+    Implements IDisposable
+
     Private ReadOnly mHome As String = Path.Combine(Path.GetTempPath(), "PluginTests_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly mSettings As String = Path.Combine(mHome, "BelvoRo", "eDocStamper2")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(mHome, True)
+    End Sub
 
     Private Sub WriteParameters(ParamArray aLines() As String)
         Directory.CreateDirectory(Path.Combine(mSettings, "plugin"))

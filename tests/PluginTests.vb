@@ -153,8 +153,13 @@ Public Class PluginTests
     End Sub
 
     <Fact>
-    Public Sub NoCommandNameEndsWithMinus2()
+    Public Sub ExitCodesOfAStartThatDoesNothing()
         WriteParameters("[option]", "mode=setting")
         Assert.Equal(-2, Start())
+        WriteParameters("[option]", "mode=setting", "commandName=cmd1")
+        Using other As New Mutex(True, "eDocStamper2Plugin")
+            Assert.Equal(-1, Start())
+            other.ReleaseMutex()
+        End Using
     End Sub
 End Class

@@ -91,6 +91,18 @@ Public Class CommandTests
     End Sub
 
     <Fact>
+    Public Sub ALogThatCannotBeSetUpIsReportedOnTheConsole()
+        Directory.CreateDirectory(mSettings)
+        Dim config As New TreeDBClass(Path.Combine(mSettings, "eDocStamper2.db"), 256)
+        EngineTests.Node(config.CreateThread("Home").CreateThread("BatchList"), "Batch1", "BatchType", "ログ",
+             "cboBatchLog=OutLog", "txtBatchErrLogFile=" & Path.Combine(mHome, "err.txt"), "txtBatchLogCyclicMax=abc")
+        config.Disconnect()
+        Assert.Equal(0, Run("-p", "ログ", NewDocuments(mHome)(0)))
+        ' The log's error is meant for the screen only: the command's screen is the console.
+        Assert.Matches("(?m)^\d{4}/\d\d/\d\d \d\d:\d\d:\d\d \d\d エラー画面のみ ", mOutput)
+    End Sub
+
+    <Fact>
     Public Sub ErrorCodes()
         AddStampBatches(mSettings, "社印")
         Assert.Equal(-1, Run("a.xdw"))

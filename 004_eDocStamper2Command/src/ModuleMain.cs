@@ -187,11 +187,13 @@ namespace eDocStamper2Command
 
                                 // Assigning through the property hooks eMessageOut, so from here
                                 // on messages sent to the "Console" object go to mMsg_eMessageOut.
-                                // Both the normal and error channels are routed to the console.
+                                // The normal and error channels, and the errors meant for the screen
+                                // only (a log that cannot be set up), are routed to the console.
                                 mMsg = new MessageControlClass();
                                 MessageControlClass messageControlClass = mMsg;
                                 messageControlClass.RegisterObject("正常", "Console");
                                 messageControlClass.RegisterObject("エラー", "Console");
+                                messageControlClass.RegisterObject("エラー画面のみ", "Console");
                                 // Failures in the version check, work-folder setup and STA-thread
                                 // start are only written to the console and are not treated as
                                 // fatal. Execution carries on, and any later failure surfaces

@@ -54,6 +54,8 @@ Public Class FormMessage
                 xListViewMessage.SetSubItemDateFormat("Date", "yyyy/MM/dd")
                 xListViewMessage.SetSubItemDateFormat("Time", "HH:mm:ss")
                 .RegisterObject("エラー", livLogList.Name, xListViewMessage)
+                ' Errors meant for the screen only (a log that cannot be set up) go to the same list.
+                .RegisterObject("エラー画面のみ", livLogList.Name, xListViewMessage)
 
                 Dim xMsgBoxMessage As New MsgboxMessage("eDocStamper2", MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
                 .RegisterObject("Err", "MsgBox1", xMsgBoxMessage)

@@ -514,9 +514,9 @@ Public Class AppBaseMacroClass
 
     ''' <summary>Applies an offset option such as "+3d" of DATE and START_DATE to a date.</summary>
     Protected Function AddDateOption(ByVal vNow As DateTime, ByVal vOption As String) As DateTime
-        ' The offset must be the whole second argument: a sign, digits and one unit letter,
+        ' The offset must be the whole option: a sign, digits and one unit letter,
         ' such as "+3d" or "-2w". Anything else, such as a missing sign or a trailing space,
-        ' is silently ignored and the current time is used unchanged.
+        ' is silently ignored and the date is returned unchanged.
         Dim vMatch As Match = Regex.Match(vOption, "^([+-])(\d+)([qyMdwhms])$")
         If vMatch.Success Then
             Dim vSign As Integer = 1

@@ -5,7 +5,6 @@
 Public MustInherit Class AppBaseFunctionClass
 
     Protected mAppExec As AppExecClass
-    Protected mBatchKey As String
     Protected mCurrent As TreeDBClass
     Protected mData As AppDataManagerClass
     Protected mFileList As AppFileListClass
@@ -18,7 +17,6 @@ Public MustInherit Class AppBaseFunctionClass
                    ByVal vData As AppDataManagerClass, ByVal vFileList As AppFileListClass, ByVal vMsg As MessageControlClass,
                    ByVal vProcLevel As Integer, ByVal vParent As Object)
         mAppExec = vAppExec
-        mBatchKey = vBatchKey
         mCurrent = vCurrent
         mData = vData
         mFileList = vFileList

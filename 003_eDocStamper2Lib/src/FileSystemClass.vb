@@ -6,9 +6,6 @@ Imports System.IO
 Public Class FileSystemClass
     Private Const RETRY_WAIT As Integer = 500
 
-    Public Sub New()
-    End Sub
-
     ' vAction を最大 vRetry 回まで試す。最後の失敗は例外のまま返す。
     Private Shared Sub Retry(ByVal vAction As Action, ByVal vRetry As Integer)
         For i As Integer = 1 To vRetry

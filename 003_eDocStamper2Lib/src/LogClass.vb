@@ -36,7 +36,7 @@ Public Class LogClass
     ''' <summary>
     ''' The file the next line goes to.
     ''' </summary>
-    Public Function GetFilePath() As String
+    Private Function GetFilePath() As String
         If mLogType = eLogType.Cyclic Then Return mFilePath
         Dim xFormat As String = If(mFileCycle = eFileCycle.Day, "yyyyMMdd", If(mFileCycle = eFileCycle.Month, "yyyyMM", "yyyy"))
         Return Path.Combine(Path.GetDirectoryName(mFilePath), Path.GetFileNameWithoutExtension(mFilePath) & "_" & DateTime.Now.ToString(xFormat, CultureInfo.InvariantCulture) & Path.GetExtension(mFilePath))

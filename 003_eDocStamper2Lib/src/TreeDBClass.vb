@@ -218,16 +218,13 @@ Public Class TreeDBClass
     End Function
 
     ''' <summary>The value stored under aKey; "" when there is none.</summary>
-    Public Property DataValue(aKey As String) As String
+    Public ReadOnly Property DataValue(aKey As String) As String
         Get
             Dim id = GetId(False)
             If id < 0 Then Return ""
             Dim ret = Scalar("SELECT Value FROM TreeData WHERE ParentId=@p0 AND Name=@p1", id, aKey)
             Return If(ret Is Nothing, "", CStr(ret))
         End Get
-        Set(value As String)
-            AddData(value, aKey)
-        End Set
     End Property
 
     Public ReadOnly Property DataType(aKey As String) As eDataType

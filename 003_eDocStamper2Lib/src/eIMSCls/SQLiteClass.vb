@@ -11,8 +11,6 @@ Namespace Global.eIMSCls
 
         Public Enum SynchronousMode
             OFF
-            NORMAL
-            FULL
         End Enum
 
         Private mConnection As SQLiteConnection

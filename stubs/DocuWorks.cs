@@ -48,7 +48,6 @@ namespace BelvoRo
         }
 
         public bool ContainsKey(string name) { return name != null && Items.ContainsKey(name); }
-        public int Count { get { return Items.Count; } }
         public IEnumerator<DocuWorksDocument> GetEnumerator() { return Items.Values.ToList().GetEnumerator(); }
         System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator() { return GetEnumerator(); }
     }

@@ -24,8 +24,6 @@ namespace BelvoRo
             get { return mJa ?? DocuWorksAnnotation.Format(Value); }
             set { if (!string.IsNullOrEmpty(value)) Value = DocuWorksAnnotation.Parse<T>(value, GetType().Name); }
         }
-
-        public override string ToString() { return Ja; }
     }
 
     /// <summary>A whole number that takes part in sums (Info.Pages + 1).</summary>
@@ -62,8 +60,8 @@ namespace BelvoRo
         /// <summary>On/off attributes. An attribute that is on reads back as XDW_OTHER, the same value as XDW_TOGGLE_ON.</summary>
         public enum XDW_TOGGLE { XDW_TOGGLE_OFF = 0, XDW_TOGGLE_ON = 1, XDW_OTHER = 1 }
 
-        /// <summary>Word wrap; wrapping is by word, so XDW_WW_ON and XDW_WW_WORD are one value.</summary>
-        public enum XDW_WW { XDW_WW_OFF = 0, XDW_WW_ON = 1, XDW_WW_WORD = 1 }
+        /// <summary>Word wrap (off is 0); wrapping is by word, so XDW_WW_ON and XDW_WW_WORD are one value.</summary>
+        public enum XDW_WW { XDW_WW_ON = 1, XDW_WW_WORD = 1 }
 
         /// <summary>Text orientation in degrees.</summary>
         public enum XDW_ATN_TEXT_ORIENTATION { Horizontal = 0, Vertical = 90 }

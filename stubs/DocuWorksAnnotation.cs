@@ -267,7 +267,6 @@ namespace BelvoRo
             }
 
             public XDW_ORIGIN Value { get; }
-            public string Ja { get { return OriginNames[Value]; } }
         }
     }
 

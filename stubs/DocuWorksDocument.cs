@@ -83,7 +83,7 @@ namespace BelvoRo
         public void Dispose() { Close(); }
     }
 
-    public class DocuWorksPageCollection : IEnumerable<DocuWorksPage>
+    public class DocuWorksPageCollection
     {
         private readonly DocuWorksDocument mDocument;
 
@@ -123,13 +123,6 @@ namespace BelvoRo
             if (before != null) before.AddBeforeSelf(pages);
             else mDocument.Xml.Root.Add(pages);
         }
-
-        public IEnumerator<DocuWorksPage> GetEnumerator()
-        {
-            return Elements.Select(e => new DocuWorksPage(mDocument, e)).GetEnumerator();
-        }
-
-        System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator() { return GetEnumerator(); }
     }
 
     public class DocuWorksPage
@@ -235,8 +228,6 @@ namespace BelvoRo
 
         internal DocuWorksAnnotationCollection(DocuWorksPage page) { mPage = page; }
 
-        public int Count { get { return mPage.Element.Elements("annotation").Count(); } }
-
         public IEnumerator<DocuWorksAnnotation> GetEnumerator()
         {
             return mPage.Element.Elements("annotation").ToList().Select(e => new DocuWorksAnnotation(mPage, e)).GetEnumerator();
@@ -246,8 +237,6 @@ namespace BelvoRo
 
         public DocuWorksAnnotation Add(XDW_AA_TEXT_INITIAL_DATA init) { return Add(init, XDW_ORIGIN.LeftTop); }
         public DocuWorksAnnotation Add(XDW_AA_BITMAP_INITIAL_DATA init) { return Add(init, XDW_ORIGIN.LeftTop); }
-        public DocuWorksAnnotation Add(XDW_AA_RECT_INITIAL_DATA init) { return Add(init, XDW_ORIGIN.LeftTop); }
-        public DocuWorksAnnotation Add(XDW_AA_STRAIGHTLINE_INITIAL_DATA init) { return Add(init, XDW_ORIGIN.LeftTop); }
 
         /// <summary>Adds an annotation whose HorPos/VerPos (mm) are measured from the origin corner
         /// of the page to the same corner of the annotation. That corner stays in place when the
@@ -319,7 +308,7 @@ namespace BelvoRo
     }
 
     /// <summary>Annotations found by a search, numbered from 1.</summary>
-    public class DocuWorksAnnotationSearchResultCollection : IEnumerable<DocuWorksAnnotation>
+    public class DocuWorksAnnotationSearchResultCollection
     {
         private readonly List<DocuWorksAnnotation> mItems;
 
@@ -345,8 +334,5 @@ namespace BelvoRo
             mItems[no - 1].Remove();
             mItems.RemoveAt(no - 1);
         }
-
-        public IEnumerator<DocuWorksAnnotation> GetEnumerator() { return mItems.GetEnumerator(); }
-        System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator() { return GetEnumerator(); }
     }
 }

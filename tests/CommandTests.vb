@@ -69,25 +69,16 @@ Public Class CommandTests
     End Function
 
     <Fact>
-    Public Sub OneBatchStampsTwoFiles()
-        AddStampBatches(mSettings, "社印")
-        Dim files = NewDocuments(mHome)
-        Assert.Equal(0, Run("-p", "社印", files(0), files(1)))
-        Assert.Equal({"社印"}, Stamps(files(0)))
-        Assert.Equal({"社印"}, Stamps(files(1)))
-        Assert.Matches("(?m)^\d{4}/\d\d/\d\d \d\d:\d\d:\d\d \d\d 正常 eDocStamper2Commandからの実行\r?$", mOutput)
-        Assert.DoesNotContain("エラー", mOutput)
-        ' The file list is deleted at the end.
-        Assert.Empty(Directory.GetFiles(Path.Combine(mSettings, "temp", "filelist")))
-    End Sub
-
-    <Fact>
-    Public Sub TwoBatchesRunOverTheSameFiles()
+    Public Sub TwoBatchesStampTwoFiles()
         AddStampBatches(mSettings, "社印", "担当印")
         Dim files = NewDocuments(mHome)
         Assert.Equal(0, Run("-p", "社印", "-p", "担当印", files(0), files(1)))
         Assert.Equal({"社印", "担当印"}, Stamps(files(0)))
         Assert.Equal({"社印", "担当印"}, Stamps(files(1)))
+        Assert.Matches("(?m)^\d{4}/\d\d/\d\d \d\d:\d\d:\d\d \d\d 正常 eDocStamper2Commandからの実行\r?$", mOutput)
+        Assert.DoesNotContain("エラー", mOutput)
+        ' The file list is deleted at the end.
+        Assert.Empty(Directory.GetFiles(Path.Combine(mSettings, "temp", "filelist")))
     End Sub
 
     <Fact>

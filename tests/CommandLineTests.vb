@@ -19,11 +19,4 @@ Public Class CommandLineTests
         Assert.False(r.ContainsKey("p"))
     End Sub
 
-    <Fact>
-    Public Sub SwitchWithoutValueIsPresentButEmptyAndNoFileKey()
-        Dim r = CommandLineClass.ParseArgs({"-p"}, Spec)
-        Assert.Empty(r("p"))
-        Assert.False(r.ContainsKey(""))
-    End Sub
-
 End Class

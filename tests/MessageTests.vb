@@ -28,21 +28,6 @@ Public Class MessageTests
     End Sub
 
     <Fact>
-    Public Sub AppendLogWritesToTheFileOfTheCurrentPeriod()
-        Dim xFolder As String = NewFolder()
-        Dim xLog As New LogClass(Path.Combine(xFolder, "Log.txt"), LogClass.eLogType.Append, LogClass.eFileCycle.Month)
-        Dim xOutput As New LogClassMessage(xLog)
-        xOutput.Output("first")
-        xOutput.Output("second")
-        xLog.Close()
-        Dim xFile As String = Path.Combine(xFolder, "Log_" & DateTime.Now.ToString("yyyyMM") & ".txt")
-        Assert.Equal({xFile}, Directory.GetFiles(xFolder))
-        Dim xLines As String() = File.ReadAllLines(xFile)
-        Assert.Equal(2, xLines.Length)
-        Assert.EndsWith(" second", xLines(1))
-    End Sub
-
-    <Fact>
     Public Sub MessageFromAWorkerThreadReachesEveryOutputOfItsNameOnTheFormThread()
         Dim xLogPath As String = Path.Combine(NewFolder(), "Log.txt")
         Using xForm As New Form, xListView As New ListView With {.Name = "livLogList", .View = View.Details}

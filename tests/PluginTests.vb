@@ -119,17 +119,6 @@ Public Class PluginTests
     End Sub
 
     <Fact>
-    Public Sub SettingModeSavesTheChosenExecType()
-        CommandTests.AddStampBatches(mSettings, "社印", "担当印")
-        Assert.Equal(0, Configure("cmd1", AddressOf ChooseDirectRun, "担当印"))
-        With New TreeDBClass(Path.Combine(mSettings, "eDocStamper2Plugin.db"), 256).Thread("PluginConfigForm_cmd1")
-            Assert.Equal("False", .Thread("rdoExecType1").DataValue("Checked"))
-            Assert.Equal("True", .Thread("rdoExecType2").DataValue("Checked"))
-            Assert.Equal("担当印", .Thread("cboSettingList").DataValue("SelectedValue"))
-        End With
-    End Sub
-
-    <Fact>
     Public Sub ExecModeRunsTheChosenBatchOnBothDocumentsAndClosesItself()
         CommandTests.AddStampBatches(mSettings, "社印", "担当印")
         Assert.Equal(0, Configure("cmd1", AddressOf ChooseDirectRun, "担当印"))

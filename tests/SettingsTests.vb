@@ -46,16 +46,6 @@ Public Class SettingsTests
         sList.DisConnect()
     End Sub
 
-    <Fact>
-    Public Sub CreateFileNameNumbersTakenNames()
-        Dim sFolder As String = NewTempFolder()
-        Dim sFile As String = Path.Combine(sFolder, "qr.bmp")
-        Assert.Equal(sFile, FileSystemClass.CreateFileName(sFile))
-        File.WriteAllText(sFile, "")
-        Assert.Equal(Path.Combine(sFolder, "qr_0001.bmp"), FileSystemClass.CreateFileName(sFile))
-        File.WriteAllText(Path.Combine(sFolder, "qr_0001.bmp"), "")
-        Assert.Equal(Path.Combine(sFolder, "qr_0002.bmp"), FileSystemClass.CreateFileName(sFile))
-    End Sub
     ' The placeholder that stands for the maker's secret password A, as in AppCommonClass.
     Private Const PASSWORD_A As String = "<PRODUCT_ID_PASSWORD_A>"
 

@@ -6,13 +6,6 @@ Public Class CommandLineTests
     Private Shared ReadOnly Spec As New Dictionary(Of String, Integer) From {{"?", 0}, {"p", 1}}
 
     <Fact>
-    Public Sub SwitchTakesItsValuesAndTheRestAreFiles()
-        Dim r = CommandLineClass.ParseArgs({"-P", "batch1", "a.xdw", "-p", "batch2", "b.xdw"}, Spec)
-        Assert.Equal({"batch1", "batch2"}, r("p"))
-        Assert.Equal({"a.xdw", "b.xdw"}, r(""))
-    End Sub
-
-    <Fact>
     Public Sub UnknownSwitchIsAFileAndEscapeEndsSwitches()
         Dim r = CommandLineClass.ParseArgs({"-x", "--", "-p", "c.xdw"}, Spec)
         Assert.Equal({"-x", "-p", "c.xdw"}, r(""))

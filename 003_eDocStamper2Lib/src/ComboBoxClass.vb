@@ -73,11 +73,11 @@ Public Class ListBoxClass
         mListBox = vListBox
     End Sub
 
-    Public Sub AddItem(ByVal vKey As Object, Optional ByVal vText As String = Nothing)
-        mDataList.Add(New KeyValuePair(Of String, String)(CStr(vKey), If(vText, CStr(vKey))))
+    Public Sub AddItem(ByVal vKey As Object, ByVal vText As String)
+        mDataList.Add(New KeyValuePair(Of String, String)(CStr(vKey), vText))
     End Sub
 
-    Public Sub BindData(Optional ByVal vValue As Object = Nothing)
+    Public Sub BindData(ByVal vValue As Object)
         ComboBoxClass.BindList(mListBox, mDataList, vValue)
     End Sub
 End Class

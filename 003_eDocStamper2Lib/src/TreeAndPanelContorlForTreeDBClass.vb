@@ -12,7 +12,6 @@ Public Class TreeAndPanelContorlForTreeDBClass
     ''' <summary>Raised after the values are loaded.</summary>
     Public Event eCustomLoad(ByVal vCtrlSaveLoad As CtrlSaveLoadForTreeDBClass, ByVal vData As TreeDBClass, ByVal vGroupName As String, ByVal vContainer As Control.ControlCollection)
 
-    Private mForm As Form
     Private mTreeView As TreeView
     Private mCtrl As CtrlSaveLoadForTreeDBClass
     Private mPanels As New Dictionary(Of String, Panel)
@@ -21,7 +20,6 @@ Public Class TreeAndPanelContorlForTreeDBClass
     Private mBaseKeyName As String = ""
 
     Public Sub New(ByVal vForm As Form, ByVal vTreeView As TreeView)
-        mForm = vForm
         mTreeView = vTreeView
         mCtrl = New CtrlSaveLoadForTreeDBClass(vForm)
     End Sub

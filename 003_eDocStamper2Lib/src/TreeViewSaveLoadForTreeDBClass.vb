@@ -136,11 +136,9 @@ End Class
 ''' Remembers which nodes are expanded and expands them again, e.g. around moving nodes.
 ''' </summary>
 Public Class TreeViewSaveLoadClass
-    Private mTreeView As TreeView
     Private mExpanded As New List(Of TreeNode)
 
     Public Sub New(ByVal vTreeView As TreeView)
-        mTreeView = vTreeView
     End Sub
 
     ''' <summary>Records the expanded nodes among vNodes, below them and the node holding them.</summary>

@@ -44,12 +44,7 @@ Public Class DataSaveLoadForTreeDBClass
                 vData.AddData(element.InnerText, key)
                 Continue For
             End If
-            Dim name As String = key
-            Dim no As Integer = 0
-            Do While vData.Exists(name)
-                name = key & CStr(no)
-                no += 1
-            Loop
+            Dim name As String = TreeAndPanelContorlForTreeDBClass.GetFreeKey(key, AddressOf vData.Exists)
             ReadThread(vData.CreateThread(name), element)
             Dim keys As New List(Of String)
             For Each k As String In vData.Keys

@@ -63,16 +63,22 @@ Public Class TreeAndPanelContorlForTreeDBClass
     ''' </summary>
     Public Function InsertNode(ByVal vIndex As Integer, ByVal vNodes As TreeNodeCollection, ByVal vName As String, ByVal vText As String, ByVal vRegisteredName As String) As TreeNode
         If vName = "" Then vName = mBaseKeyName
-        Dim key As String = vName
-        Dim no As Integer = 0
-        Do While vNodes.ContainsKey(key)
-            key = vName & CStr(no)
-            no += 1
-        Loop
+        Dim key As String = GetFreeKey(vName, AddressOf vNodes.ContainsKey)
         Dim nodeType() As String = mNodeTypes(vRegisteredName)
         Dim node As New TreeNode(vText) With {.Name = key, .Tag = nodeType(0), .ImageKey = nodeType(1), .SelectedImageKey = nodeType(1), .ToolTipText = nodeType(2)}
         If vIndex < 0 Then vNodes.Add(node) Else vNodes.Insert(vIndex, node)
         Return node
+    End Function
+
+    ''' <summary>vName, or vName followed by 0, 1, … when vExists already takes it.</summary>
+    Friend Shared Function GetFreeKey(ByVal vName As String, ByVal vExists As Func(Of String, Boolean)) As String
+        Dim key As String = vName
+        Dim no As Integer = 0
+        Do While vExists(key)
+            key = vName & CStr(no)
+            no += 1
+        Loop
+        Return key
     End Function
 
     ''' <summary>vNode or its nearest ancestor with the Tag vTag.</summary>

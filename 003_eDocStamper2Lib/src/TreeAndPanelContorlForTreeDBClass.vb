@@ -107,7 +107,7 @@ Public Class TreeAndPanelContorlForTreeDBClass
         Return TreeViewSaveLoadForTreeDBClass.GetPathOfKey(vNode)
     End Function
 
-    ''' <summary>Drops the stored thread of a node, panel values and child steps included.</summary>
+    ''' <summary>Empties the stored thread of a node: its panel values and child steps.</summary>
     Public Sub RemovePanel(ByVal vSetting As TreeDBClass, ByVal vFullPathOfKey As String)
         If vSetting.ExistsOfPath(vFullPathOfKey) Then vSetting.ThreadOfPath(vFullPathOfKey).Clear()
     End Sub

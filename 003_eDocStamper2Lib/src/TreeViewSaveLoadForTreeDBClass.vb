@@ -54,7 +54,7 @@ Public Class TreeViewSaveLoadForTreeDBClass
     End Sub
 
     ''' <summary>
-    ''' Writes the whole tree (or vNode's children) into TreeData, in the tree's order, and drops the
+    ''' Writes the whole tree (or vNode's children) into TreeData, in the tree's order, and empties the
     ''' node threads whose nodes are gone. The whole tree's save also keeps which node is selected.
     ''' </summary>
     Public Sub Save(Optional ByVal vNode As TreeNode = Nothing)

@@ -12,7 +12,6 @@ Public Class TreeAndPanelContorlForTreeDBClass
     ''' <summary>Raised after the values are loaded.</summary>
     Public Event eCustomLoad(ByVal vCtrlSaveLoad As CtrlSaveLoadForTreeDBClass, ByVal vData As TreeDBClass, ByVal vGroupName As String, ByVal vContainer As Control.ControlCollection)
 
-    Private mForm As Form
     Private mTreeView As TreeView
     Private mCtrl As CtrlSaveLoadForTreeDBClass
     Private mPanels As New Dictionary(Of String, Panel)
@@ -21,7 +20,6 @@ Public Class TreeAndPanelContorlForTreeDBClass
     Private mBaseKeyName As String = ""
 
     Public Sub New(ByVal vForm As Form, ByVal vTreeView As TreeView)
-        mForm = vForm
         mTreeView = vTreeView
         mCtrl = New CtrlSaveLoadForTreeDBClass(vForm)
     End Sub
@@ -65,16 +63,22 @@ Public Class TreeAndPanelContorlForTreeDBClass
     ''' </summary>
     Public Function InsertNode(ByVal vIndex As Integer, ByVal vNodes As TreeNodeCollection, ByVal vName As String, ByVal vText As String, ByVal vRegisteredName As String) As TreeNode
         If vName = "" Then vName = mBaseKeyName
-        Dim key As String = vName
-        Dim no As Integer = 0
-        Do While vNodes.ContainsKey(key)
-            key = vName & CStr(no)
-            no += 1
-        Loop
+        Dim key As String = GetFreeKey(vName, AddressOf vNodes.ContainsKey)
         Dim nodeType() As String = mNodeTypes(vRegisteredName)
         Dim node As New TreeNode(vText) With {.Name = key, .Tag = nodeType(0), .ImageKey = nodeType(1), .SelectedImageKey = nodeType(1), .ToolTipText = nodeType(2)}
         If vIndex < 0 Then vNodes.Add(node) Else vNodes.Insert(vIndex, node)
         Return node
+    End Function
+
+    ''' <summary>vName, or vName followed by 0, 1, … when vExists already takes it.</summary>
+    Friend Shared Function GetFreeKey(ByVal vName As String, ByVal vExists As Func(Of String, Boolean)) As String
+        Dim key As String = vName
+        Dim no As Integer = 0
+        Do While vExists(key)
+            key = vName & CStr(no)
+            no += 1
+        Loop
+        Return key
     End Function
 
     ''' <summary>vNode or its nearest ancestor with the Tag vTag.</summary>
@@ -103,7 +107,7 @@ Public Class TreeAndPanelContorlForTreeDBClass
         Return TreeViewSaveLoadForTreeDBClass.GetPathOfKey(vNode)
     End Function
 
-    ''' <summary>Drops the stored thread of a node, panel values and child steps included.</summary>
+    ''' <summary>Empties the stored thread of a node: its panel values and child steps.</summary>
     Public Sub RemovePanel(ByVal vSetting As TreeDBClass, ByVal vFullPathOfKey As String)
         If vSetting.ExistsOfPath(vFullPathOfKey) Then vSetting.ThreadOfPath(vFullPathOfKey).Clear()
     End Sub

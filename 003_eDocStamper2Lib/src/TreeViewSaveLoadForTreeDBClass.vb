@@ -54,7 +54,7 @@ Public Class TreeViewSaveLoadForTreeDBClass
     End Sub
 
     ''' <summary>
-    ''' Writes the whole tree (or vNode's children) into TreeData, in the tree's order, and drops the
+    ''' Writes the whole tree (or vNode's children) into TreeData, in the tree's order, and empties the
     ''' node threads whose nodes are gone. The whole tree's save also keeps which node is selected.
     ''' </summary>
     Public Sub Save(Optional ByVal vNode As TreeNode = Nothing)
@@ -136,11 +136,9 @@ End Class
 ''' Remembers which nodes are expanded and expands them again, e.g. around moving nodes.
 ''' </summary>
 Public Class TreeViewSaveLoadClass
-    Private mTreeView As TreeView
     Private mExpanded As New List(Of TreeNode)
 
     Public Sub New(ByVal vTreeView As TreeView)
-        mTreeView = vTreeView
     End Sub
 
     ''' <summary>Records the expanded nodes among vNodes, below them and the node holding them.</summary>

@@ -257,7 +257,7 @@ Partial Public Class FormConfig
             .AllowFullOpen = True
             .SolidColorOnly = False
             .FullOpen = True
-            Dim customColors(16) As Integer
+            Dim customColors(15) As Integer
             If gConfigInfo.Exists("CustomColors") Then
                 With gConfigInfo.GetThread("CustomColors")
                     Dim i As Integer = 0

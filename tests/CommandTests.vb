@@ -95,6 +95,8 @@ Public Class CommandTests
 
     <Fact>
     Public Sub ErrorCodes()
+        Assert.Equal(0, Run("-?"))
+        Assert.StartsWith("◆使用方法", mOutput)
         AddStampBatches(mSettings, "社印")
         Assert.Equal(-1, Run("a.xdw"))
         Assert.Equal(-3, Run("a.xdw", "-p"))

@@ -199,6 +199,76 @@ Public Class ConfigTests
         Assert.Equal("{%XDW_GET(PageLoopCount)}", form.txtPasteAnnoRectPage.Text)
     End Sub
 
+    ''' <summary>Selects aNode, as a right-click does, and clicks its tree menu's item aTag.</summary>
+    Private Shared Sub ClickMenu(ByVal aForm As FormConfig, ByVal aNode As TreeNode, ByVal aTag As String)
+        aForm.TreeView1.SelectedNode = aNode
+        Assert.Empty(Answer(Sub() FindMenuItem(aForm.TreeView1.ContextMenuStrip.Items, aTag).PerformClick()))
+    End Sub
+
+    Private Shared Function Texts(ByVal aNode As TreeNode) As String()
+        Return aNode.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub BatchIsCopiedAndItsStepsRenamedMovedAndDeletedThroughTheTreeMenu()
+        Dim folder As String = NewFolder()
+        Dim form As FormConfig = Start(folder)
+        Dim batchList As TreeNode = FindNode(form.TreeView1.Nodes, "BatchListType")
+        ClickMenu(form, batchList, "AddBatch1")
+        Dim batch As TreeNode = batchList.Nodes(0)
+        form.TreeView1.SelectedNode = FindNode(batch.Nodes, "PasteAnnoTextType")
+        form.txtPasteAnnoTextFormat.Text = "承認済"
+        Dim fileLoop As TreeNode = batch.Nodes(0)
+        ClickMenu(form, fileLoop, "AddFileCopy")
+        ClickMenu(form, fileLoop, "AddFileCopy")
+        Assert.Equal({"XDW文書オープン1", "条件分岐1", "ファイルコピー1", "ファイルコピー2"}, Texts(fileLoop))
+        ClickMenu(form, batch, "CopyBatch")
+
+        ClickMenu(form, fileLoop.Nodes(3), "RenameProc")
+        form.TreeView1.Controls.OfType(Of TextBox).Single().Text = "控えのコピー"
+        fileLoop.Nodes(3).EndEdit(False)
+        ClickMenu(form, fileLoop.Nodes(2), "DeleteProc")
+        ClickMenu(form, fileLoop.Nodes(2), "UpProc")
+        Assert.Empty(Answer(Sub() form.ButtonOK.PerformClick()))
+
+        ' the saved tree, as the program shows it at its next start
+        form = Start(folder)
+        batchList = FindNode(form.TreeView1.Nodes, "BatchListType")
+        Assert.Equal({"バッチ1", "バッチ2"}, Texts(batchList))
+        Assert.Equal({"XDW文書オープン1", "控えのコピー", "条件分岐1"}, Texts(batchList.Nodes(0).Nodes(0)))
+        Dim copy As TreeNode = batchList.Nodes(1)
+        Assert.Equal({"XDW文書オープン1", "条件分岐1", "ファイルコピー1", "ファイルコピー2"}, Texts(copy.Nodes(0)))
+        form.TreeView1.SelectedNode = FindNode(copy.Nodes, "PasteAnnoTextType")
+        Assert.Equal("承認済", form.txtPasteAnnoTextFormat.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SchedulesAddedThroughTheTreeMenuAreSavedWithOk()
+        Dim form As FormConfig = Start(NewFolder())
+        ClickMenu(form, FindNode(form.TreeView1.Nodes, "BatchListType"), "AddBatch1")
+        Dim scheduleList As TreeNode = FindNode(form.TreeView1.Nodes, "ScheduleListType")
+        ClickMenu(form, scheduleList, "AddSchedule")
+        ClickMenu(form, scheduleList, "AddSchedule")
+        Assert.Equal({"スケジュール1", "スケジュール2"}, Texts(scheduleList))
+        form.TreeView1.SelectedNode = scheduleList.Nodes(0)
+        form.rdoScheduleTime.Checked = True
+        form.txtTime.Text = "25:70"
+        Assert.Equal({"HH:MMの形式で時分を入力して下さい。(例 15:08)"}, Answer(Sub() form.btnTimeAdd.PerformClick()))
+        form.txtTime.Text = "08:30"
+        Assert.Empty(Answer(Sub() form.btnTimeAdd.PerformClick()))
+        Assert.Empty(Answer(Sub() form.ButtonOK.PerformClick()))
+
+        Dim config As New TreeDBClass(gIni.ProcIniFileName, 256)
+        Assert.Equal("スケジュール2", config.ThreadOfPath("\Home\ScheduleList\Schedule0\").DataValue("Text"))
+        With config.ThreadOfPath("\Home\ScheduleList\Schedule\ScheduleType\")
+            Assert.Equal("バッチ1", .Thread("cmbTargetProc").DataValue("SelectedValue"))
+            Assert.Equal("True", .Thread("rdoScheduleTime").DataValue("Checked"))
+            Dim times As TreeDBClass = .Thread("lstTime").Thread("Items")
+            Assert.Equal({"08:30"}, times.Keys.Select(Function(k) times.DataValue(k)).ToArray())
+        End With
+    End Sub
+
     Private Shared Function FindMenuItem(ByVal aItems As ToolStripItemCollection, ByVal aTag As String) As ToolStripItem
         For Each item As ToolStripItem In aItems
             If CStr(item.Tag) = aTag Then Return item

@@ -116,43 +116,4 @@ Public Class FrameworkTests
         Assert.Equal("FileCopyType", steps(0).Tag)
         Assert.Same(steps(0), tree2.SelectedNode)
     End Sub
-
-    <Fact>
-    Public Sub CopiedBatchIsPastedAsTheLastSiblingUnderAFreeKey()
-        Dim setting As TreeDBClass = NewSetting()
-        Dim tree As New TreeView
-        Dim ctrl As TreeAndPanelContorlForTreeDBClass = NewController(tree)
-        Dim batch As TreeNode = ctrl.AddNode(tree.Nodes, "Batch", "バッチ1", "Batch")
-        ctrl.AddNode(batch.Nodes, "Loop", "ファイルの繰り返し1", "Loop")
-        Dim saveLoad As New TreeViewSaveLoadForTreeDBClass(tree, Nothing) With {.TreeData = setting}
-        saveLoad.Save()
-        setting.Thread("Batch").CreateThread("BatchType").CreateThread("txtBatchDescription").AddData("1行目" & vbCrLf & "2行目", "Text")
-
-        ' as FormConfig's CopyBatch and PasteProc do it
-        Dim text As String = (New DataSaveLoadForTreeDBClass).GetSaveString(setting, "eDocStamper2SettingProc")
-        Dim data As New DataSaveLoadForTreeDBClass
-        data.InsertLoadString(setting, text, "eDocStamper2SettingProc", setting.Count + 1)
-        saveLoad.TreeData = setting.ThreadOfNumber(setting.Count)
-        saveLoad.Load(tree.Nodes(0).Parent)
-
-        Assert.Equal({"Batch", "Batch0"}, {tree.Nodes(0).Name, tree.Nodes(1).Name})
-        Assert.Equal("ファイルの繰り返し1", tree.Nodes(1).Nodes(0).Text)
-        Assert.Equal("1行目" & vbCrLf & "2行目", setting.Thread("Batch0").Thread("BatchType").Thread("txtBatchDescription").DataValue("Text"))
-    End Sub
-
-    <Fact>
-    Public Sub NodeKeysAndTextsStayUniqueAmongSiblings()
-        Dim tree As New TreeView
-        Dim ctrl As TreeAndPanelContorlForTreeDBClass = NewController(tree)
-        Dim batch As TreeNode = ctrl.AddNode(tree.Nodes, "Batch", "バッチ1", "Batch")
-        Dim loop1 As TreeNode = ctrl.AddNode(batch.Nodes, "Loop", ctrl.GetUniqueTextOfNoInAllNode(batch.Nodes, "ファイルの繰り返し", True), "Loop")
-        ctrl.AddNode(loop1.Nodes, "FileCopy", ctrl.GetUniqueTextOfNoInAllNode(batch.Nodes, "ファイルの繰り返し"), "FileCopy")
-        Dim loop3 As TreeNode = ctrl.AddNode(batch.Nodes, "Loop", ctrl.GetUniqueTextOfNoInAllNode(batch.Nodes, "ファイルの繰り返し", True), "Loop")
-        Assert.Equal({"Loop", "Loop0"}, {loop1.Name, loop3.Name})
-        Assert.Equal({"ファイルの繰り返し1", "ファイルの繰り返し2", "ファイルの繰り返し3"}, {loop1.Text, loop1.Nodes(0).Text, loop3.Text})
-        Assert.True(ctrl.ExistsUniqueTextInAllNode(batch.Nodes, "ファイルの繰り返し2"))
-        Assert.False(ctrl.ExistsUniqueText(batch.Nodes, "ファイルの繰り返し2"))
-        Assert.Same(batch, ctrl.GetNode(loop1.Nodes(0), "BatchType"))
-        Assert.Same(loop1.Nodes(0), ctrl.GetNode(ctrl.GetFullPathOfKey(loop1.Nodes(0))))
-    End Sub
 End Class

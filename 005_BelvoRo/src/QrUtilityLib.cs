@@ -591,7 +591,22 @@ namespace BelvoRo
                 var bisize = Marshal.SizeOf(typeof(BITMAPINFOHEADER));
 
                 // ビットマップオブジェクトを作成する
-                var bmp = new Bitmap(bi.biWidth, Math.Abs(bi.biHeight), stride, pixformat, (IntPtr)(pbiHdr.ToInt32() + bisize + pltsize));
+                var bmp = new Bitmap(bi.biWidth, Math.Abs(bi.biHeight), pixformat);
+                var bmpdata = bmp.LockBits(new Rectangle(0, 0, bmp.Width, bmp.Height), ImageLockMode.WriteOnly, pixformat);
+                try
+                {
+                    var copysize = Math.Min(stride, Math.Abs(bmpdata.Stride));
+                    var srcline = new byte[copysize];
+                    for (int y = 0; y < bmp.Height; y++)
+                    {
+                        Marshal.Copy((IntPtr)(pbiHdr.ToInt32() + bisize + pltsize + y * stride), srcline, 0, copysize);
+                        Marshal.Copy(srcline, 0, (IntPtr)(bmpdata.Scan0.ToInt32() + y * bmpdata.Stride), copysize);
+                    }
+                }
+                finally
+                {
+                    bmp.UnlockBits(bmpdata);
+                }
                 // Pixels per metre back to DPI. Example: 3780 * 0.0254 = 96.012.
                 var hRes = bi.biXPelsPerMeter * DPM_TO_DPI;
                 var vRes = bi.biYPelsPerMeter * DPM_TO_DPI;
@@ -732,7 +747,7 @@ namespace BelvoRo
             // TIFFの圧縮方式を取得する
             var enc = EncoderValue.ColorTypeCMYK;
             // Tag 259 holds the TIFF compression scheme.
-            var pf = bmpTiff.GetPropertyItem(PROPERTY_ID_TIFF_COMPRESSION);
+            var pf = (0 <= Array.IndexOf(bmpTiff.PropertyIdList, PROPERTY_ID_TIFF_COMPRESSION)) ? bmpTiff.GetPropertyItem(PROPERTY_ID_TIFF_COMPRESSION) : null;
             if (pf != null)
             {
                 // Only a single 16-bit value is read; any other length leaves the marker value in

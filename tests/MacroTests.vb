@@ -64,7 +64,7 @@ Public Class MacroTests
         mConfig.Thread("Home").CreateThread("HomeType").CreateThread("livGlobalDataList").CreateThread("ListViewItem").CreateThread("会社").CreateThread("SubItem").AddData("ACME", "String")
         Assert.Equal("\\srv\ACME\", Parse("\\srv\{%GET_GLOBAL_DATA(会社)}\"))
         Assert.Throws(Of AppException)(Function() Parse("{%GET_GLOBAL_DATA(none)}"))
-        ' the configuration program's parser (FormConfig.30.vb)
+        ' the configuration program's parser (FormConfig.LoadAndContextMenu.vb)
         Dim sSt As New StringTokenizerOfeDocArrangementClass
         Dim sParse As New ParseOfeDocArrangementClass(sSt, New AppMacroInConfigClass(sSt, New MessageControlClass, mConfig, False).pMacro)
         sSt.Text = "{%TO_LOWER({%GET_GLOBAL_DATA(会社)})}"

@@ -44,9 +44,10 @@ Partial Class FormConfig
             Dim aOpenFileDialog As OpenFileDialog = New OpenFileDialog
 
             With aOpenFileDialog
-                ' For an existing file only the bare name is prefilled. InitialDirectory stays
-                ' unset, so the dialog opens in its own default folder, not the file's folder.
+                ' For an existing file the bare name is prefilled and InitialDirectory is set to
+                ' the file's folder, so the dialog opens where the file is.
                 If System.IO.File.Exists(Me.txtPasteAnnoImageFile.Text) Then
+                    .InitialDirectory = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(Me.txtPasteAnnoImageFile.Text))
                     .FileName = System.IO.Path.GetFileName(Me.txtPasteAnnoImageFile.Text)
                 End If
                 ' A path that is a folder is used as the start folder instead. A path cannot be

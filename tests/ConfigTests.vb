@@ -252,6 +252,10 @@ Public Class ConfigTests
         ClickMenu(form, scheduleList, "AddSchedule")
         Assert.Equal({"スケジュール1", "スケジュール2"}, Texts(scheduleList))
         form.TreeView1.SelectedNode = scheduleList.Nodes(0)
+        ' the excluded hours are compared as times, not as text
+        form.txtOutStartTime.Text = "9:00"
+        form.txtOutEndTime.Text = "10:00"
+        Assert.Empty(Answer(Sub() form.btnOutAdd.PerformClick()))
         form.rdoScheduleTime.Checked = True
         form.txtTime.Text = "25:70"
         Assert.Equal({"HH:MMの形式で時分を入力して下さい。(例 15:08)"}, Answer(Sub() form.btnTimeAdd.PerformClick()))

@@ -168,7 +168,7 @@ Partial Public Class FormConfig
                     .Focus()
                     .SelectAll()
                     Exit Sub
-                ElseIf txtOutStartTime.Text > txtOutEndTime.Text Then
+                ElseIf ToMinutes(txtOutEndTime.Text) >= 0 AndAlso ToMinutes(txtOutStartTime.Text) > ToMinutes(txtOutEndTime.Text) Then
                     mMsg.MessageOut("終了時刻は開始時刻以後の時刻を入力してください。" & vbCrLf & _
                                      "24:00をまたがる場合は、以下の様に設定を2つ追加します。" & vbCrLf & _
                                      "22:00～24:00" & vbCrLf & _
@@ -201,6 +201,17 @@ Partial Public Class FormConfig
             ErrorMessage(vException)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Converts "H:MM" or "HH:MM" to minutes since midnight; returns -1 when the text is not in that form.
+    ''' </summary>
+    Private Function ToMinutes(ByVal vText As String) As Integer
+        Dim vParts() As String = vText.Split(":"c)
+        Dim vHour As Integer
+        Dim vMinute As Integer
+        If vParts.Length <> 2 OrElse Not Integer.TryParse(vParts(0), vHour) OrElse Not Integer.TryParse(vParts(1), vMinute) Then Return -1
+        Return vHour * 60 + vMinute
+    End Function
 
     Private Sub btnOutDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOutDel.Click
         Try

@@ -150,8 +150,9 @@ Partial Public Class FormConfig
             ' Positions 0 and 1 insert beside anode among its siblings. Position 0 takes anode's
             ' own index and pushes anode down; position 1 goes right after it. Example: anode at
             ' DataNo 3 puts the paste at 3 or 4.
-            dataSave.InsertLoadString(anode.Parent, setting, "eDocStamper2SettingProc", CInt(anode.Parent.DataNo(anode.Name) + position))
-            loadData.TreeData = anode.Parent.ThreadOfNumber(CInt(anode.Parent.DataNo(anode.Name) + position))
+            Dim insertNo As Integer = CInt(anode.Parent.DataNo(anode.Name) + position)
+            dataSave.InsertLoadString(anode.Parent, setting, "eDocStamper2SettingProc", insertNo)
+            loadData.TreeData = anode.Parent.ThreadOfNumber(insertNo)
         End If
 
         loadData.Load(TreeView1.SelectedNode.Parent)
@@ -228,10 +229,10 @@ Partial Public Class FormConfig
                         e.CancelEdit = True
                     End If
                 End If
-                ' Turns label editing off again, so only an explicit request can start another
-                ' edit.
-                TreeView1.LabelEdit = False
             End If
+            ' Turns label editing off again, so only an explicit request can start another
+            ' edit.
+            TreeView1.LabelEdit = False
         Catch ex As Exception
             ErrorMessage(ex)
         End Try

@@ -138,6 +138,7 @@ Public Class FormMessage
 
     Private Sub Execute()
         Try
+            mIsRunning = True
             mMsg.MessageOut("", "StartProc", "")
 
             Dim xNumber As Integer = 1
@@ -156,6 +157,7 @@ Public Class FormMessage
         Catch ex As Exception
             mMsg.MessageOut(ex.Message, "Err", "")
         Finally
+            mIsRunning = False
             mMsg.MessageOut("", "EndProc", "")
             ' After a run, FileList returns Nothing.
             mFileList = Nothing

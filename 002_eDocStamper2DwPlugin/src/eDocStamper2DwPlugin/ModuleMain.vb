@@ -362,7 +362,7 @@ Module ModuleMain
                     End Try
                 End If
 
-                ' Not reached on an exception; the Catch returns 1 without deleting the list file.
+                ' Not reached on an exception; the Catch deletes the list file and returns 1.
                 EndProc()
 
                 Return ret
@@ -370,6 +370,7 @@ Module ModuleMain
             End Using
         Catch ex As Exception
             ErrorMessage(ex)
+            EndProc()
             Return 1
         End Try
     End Function

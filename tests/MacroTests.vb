@@ -41,6 +41,7 @@ Public Class MacroTests
         Assert.Equal("a,b|c", Parse("{%REPLACE({%REPLACE(a-b-c,-,|,)},b|,,b||)}"))
         Assert.Equal("1" & vbTab & "2" & vbCrLf, Parse("{%TRIM(1|t2|rn)}"))
         Assert.Equal("{%UNKNOWN(x, y)} [L] IF(1)", Parse("{%UNKNOWN(x, y)} [L] IF(1)"))
+        Assert.Equal("[--][]", Parse("[{%STRING(-,2)}][{%STRING(,3)}]"))
     End Sub
 
     <Fact>

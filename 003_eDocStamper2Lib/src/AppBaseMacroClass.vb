@@ -476,11 +476,11 @@ Public Class AppBaseMacroClass
         End If
         Dim vStr As String = vArray.Item(0).ToString
         Dim vCount As Integer = vArray.Item(1)
-        ' A negative count gives an empty string. Text longer than one character is appended count
-        ' times, so "ab" with 3 gives "ababab" and with 0 gives "".
+        ' A negative count gives an empty string. Text of any other length than one character is
+        ' appended count times, so "ab" with 3 gives "ababab", with 0 gives "", and "" gives "".
         If vCount < 0 Then
             vResult = ""
-        ElseIf vStr.Length > 1 Then
+        ElseIf vStr.Length <> 1 Then
             Dim vSb As StringBuilder = New StringBuilder()
             For i As Integer = 1 To vCount
                 vSb.Append(vStr)

@@ -362,9 +362,15 @@ Public Class AppDataManagerClass
         With mDataByName '処理名モジュールのLoop
             For Each aThreadKey As String In .Key
                 Dim aThread As DataClass = .Thread(aThreadKey)
-                If aThread.Exists("TargetTempFiles") Then
-                    For Each aFileName As String In CType(aThread.DataReference("TargetTempFiles"), ArrayList)
-                        FileSystemClass.DeleteFile(aFileName, 5)
+                If aThreadKey = "ProcStatus" Then
+                    For Each aNameKey As String In aThread.Key
+                        Dim aNameThread As DataClass = aThread.Thread(aNameKey)
+                        If aNameThread.Exists("TargetTempFiles") Then
+                            For Each aFileName As String In CType(aNameThread.DataReference("TargetTempFiles"), ArrayList)
+                                FileSystemClass.DeleteFile(aFileName, 5)
+                            Next
+                        End If
+                        aNameThread = Nothing
                     Next
                 End If
                 aThread = Nothing

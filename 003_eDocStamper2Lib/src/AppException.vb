@@ -102,10 +102,10 @@ Public Class AppException
 
         ' マクロ
         aMessageList(0) = aMessage
-        If Me.mMacroName <> "" Then
-            Me.mMacroName = "マクロ[" + Me.mMacroName + "]"
-        End If
         aMessageList(1) = Me.mMacroName
+        If Me.mMacroName <> "" Then
+            aMessageList(1) = "マクロ[" + Me.mMacroName + "]"
+        End If
         aMessage = Join(aMessageList)
         aMessage = Trim(aMessage)
 
@@ -119,19 +119,19 @@ Public Class AppException
 
         ' プロセス名
         aMessageList(0) = aMessage
-        If Me.mProcName <> "" Then
-            Me.mProcName = "処理名[" + Me.mProcName + "]"
-        End If
         aMessageList(1) = Me.mProcName
+        If Me.mProcName <> "" Then
+            aMessageList(1) = "処理名[" + Me.mProcName + "]"
+        End If
         aMessage = Join(aMessageList)
         aMessage = Trim(aMessage)
 
         ' DocuWorksApiのエラーマッセージ
         aMessageList(0) = aMessage
-        If Me.mDwApi <> "" Then
-            Me.mDwApi = "DocuWorksAPIのエラーメッセージ[" + Me.mDwApi + "]"
-        End If
         aMessageList(1) = Me.mDwApi
+        If Me.mDwApi <> "" Then
+            aMessageList(1) = "DocuWorksAPIのエラーメッセージ[" + Me.mDwApi + "]"
+        End If
         aMessage = Join(aMessageList)
         aMessage = Trim(aMessage)
 

@@ -169,16 +169,19 @@ Public Class AppFileMoveCopyClass
         Dim password As String = "key"
         '挿入先の文書
         Dim toDocument = dw.OpenDocument(toPath, Nothing, Nothing, password)
-        '末尾に挿入の場合
-        If overlapType = "XdwInsertBottom" Then
-            ' Pages + 1 appends after the last page: for a 3-page document the inserted pages
-            ' start at page 4.
-            insertPageNumber = toDocument.Info.Pages + 1
-        End If
-        '文書を挿入。実際は束ねを行って個ファーを置換。
-        toDocument.Pages.Insert(insertPageNumber, fromPath)
-        toDocument.Save()
-        toDocument.Close()
+        Try
+            '末尾に挿入の場合
+            If overlapType = "XdwInsertBottom" Then
+                ' Pages + 1 appends after the last page: for a 3-page document the inserted pages
+                ' start at page 4.
+                insertPageNumber = toDocument.Info.Pages + 1
+            End If
+            '文書を挿入。実際は束ねを行って個ファーを置換。
+            toDocument.Pages.Insert(insertPageNumber, fromPath)
+            toDocument.Save()
+        Finally
+            toDocument.Close()
+        End Try
         toDocument = Nothing
         mMsg.MessageOut("ファイル" & mTypeJP & "(" & mTypeJP & "先のファイル """ & toPath & """ に束ねました。", "正常", "")
 

@@ -52,12 +52,15 @@ Public Class MacroTests
         Assert.Equal("no", Parse("{%IF(abc != abc,yes,no)}"))
         Assert.Equal("ok", Parse("{%IF(1=2,{%RAISE_ERROR(x)},ok)}"))
         Assert.Throws(Of AppException)(Function() Parse("{%IF(123456789=1,a,b)}"))
+        ' decimals are compared as they are, not rounded to whole numbers
+        Assert.Equal("no", Parse("{%IF(1.5=2,yes,no)}"))
     End Sub
 
     <Fact>
     Public Sub LoopRepeatsItsBodyWithItsIndex()
         Assert.Equal("<1:a1a2><2:a1a2>", Parse("{%LOOP L1 2(<[L_IDX(L1)]:{%LOOP L2 2({%TO_LOWER(A)}[L_IDX(L2)])}>)}"))
         Assert.Equal("[]", Parse("[{%LOOP L1 0(x)}]"))
+        Assert.Equal("[b]", Parse("[{%IF(1=2,{%LOOP L1 0(x)}a,b)}]"))
     End Sub
 
     <Fact>

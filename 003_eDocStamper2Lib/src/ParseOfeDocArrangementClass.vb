@@ -378,7 +378,7 @@ Public Class ParseOfeDocArrangementClass
                 vRet = vRet & Statlist("")
             End If
 
-            If CInt(sLoopCount) = 0 Then
+            If mIfFalse.Count = 0 AndAlso CInt(sLoopCount) = 0 Then
                 SkipStringToNextMacroClose()
             End If
 
@@ -598,37 +598,37 @@ Public Class ParseOfeDocArrangementClass
             Else
                 Select Case Trim(vFugo)
                     Case ">"
-                        If CLng(vLeftString) > CLng(vRightString) Then
+                        If CDbl(vLeftString) > CDbl(vRightString) Then
                             rRet = True
                         Else
                             rRet = False
                         End If
                     Case "<"
-                        If CLng(vLeftString) < CLng(vRightString) Then
+                        If CDbl(vLeftString) < CDbl(vRightString) Then
                             rRet = True
                         Else
                             rRet = False
                         End If
                     Case ">=", "=>"
-                        If CLng(vLeftString) >= CLng(vRightString) Then
+                        If CDbl(vLeftString) >= CDbl(vRightString) Then
                             rRet = True
                         Else
                             rRet = False
                         End If
                     Case "<=", "=<"
-                        If CLng(vLeftString) <= CLng(vRightString) Then
+                        If CDbl(vLeftString) <= CDbl(vRightString) Then
                             rRet = True
                         Else
                             rRet = False
                         End If
                     Case "="
-                        If CLng(vLeftString) = CLng(vRightString) Then
+                        If CDbl(vLeftString) = CDbl(vRightString) Then
                             rRet = True
                         Else
                             rRet = False
                         End If
                     Case "!="
-                        If CLng(vLeftString) <> CLng(vRightString) Then
+                        If CDbl(vLeftString) <> CDbl(vRightString) Then
                             rRet = True
                         Else
                             rRet = False

@@ -190,10 +190,9 @@ namespace eDocStamper2Command
                                 // The normal and error channels, and the errors meant for the screen
                                 // only (a log that cannot be set up), are routed to the console.
                                 mMsg = new MessageControlClass();
-                                MessageControlClass messageControlClass = mMsg;
-                                messageControlClass.RegisterObject("正常", "Console");
-                                messageControlClass.RegisterObject("エラー", "Console");
-                                messageControlClass.RegisterObject("エラー画面のみ", "Console");
+                                mMsg.RegisterObject("正常", "Console");
+                                mMsg.RegisterObject("エラー", "Console");
+                                mMsg.RegisterObject("エラー画面のみ", "Console");
                                 // Failures in the version check, work-folder setup and STA-thread
                                 // start are only written to the console and are not treated as
                                 // fatal. Execution carries on, and any later failure surfaces
@@ -205,8 +204,7 @@ namespace eDocStamper2Command
                                 catch (Exception ex)
                                 {
                                     ProjectData.SetProjectError(ex);
-                                    Exception ex2 = ex;
-                                    Console.WriteLine("予期せぬエラー" + ex2.Message);
+                                    Console.WriteLine("予期せぬエラー" + ex.Message);
                                     ProjectData.ClearProjectError();
                                 }
 
@@ -216,11 +214,10 @@ namespace eDocStamper2Command
                                     {
                                         DocuWorks.WorkFolder = CreateTempFolder("docuworks_class");
                                     }
-                                    catch (Exception ex3)
+                                    catch (Exception ex)
                                     {
-                                        ProjectData.SetProjectError(ex3);
-                                        Exception ex4 = ex3;
-                                        Console.WriteLine("予期せぬエラー" + ex4.Message);
+                                        ProjectData.SetProjectError(ex);
+                                        Console.WriteLine("予期せぬエラー" + ex.Message);
                                         ProjectData.ClearProjectError();
                                     }
 
@@ -228,11 +225,10 @@ namespace eDocStamper2Command
                                     {
                                         DocuWorks.InitializeResidentStaThread();
                                     }
-                                    catch (Exception ex5)
+                                    catch (Exception ex)
                                     {
-                                        ProjectData.SetProjectError(ex5);
-                                        Exception ex6 = ex5;
-                                        Console.WriteLine("予期せぬエラー" + ex6.Message);
+                                        ProjectData.SetProjectError(ex);
+                                        Console.WriteLine("予期せぬエラー" + ex.Message);
                                         ProjectData.ClearProjectError();
                                     }
 
@@ -244,11 +240,10 @@ namespace eDocStamper2Command
                                     {
                                         DocuWorks.FinalizeResidentStaThread();
                                     }
-                                    catch (Exception ex7)
+                                    catch (Exception ex)
                                     {
-                                        ProjectData.SetProjectError(ex7);
-                                        Exception ex8 = ex7;
-                                        Console.WriteLine("予期せぬエラー" + ex8.Message);
+                                        ProjectData.SetProjectError(ex);
+                                        Console.WriteLine("予期せぬエラー" + ex.Message);
                                         ProjectData.ClearProjectError();
                                     }
                                 }
@@ -256,22 +251,20 @@ namespace eDocStamper2Command
                                 result = mRetrunValue;
                             }
                         }
-                        catch (Exception ex9)
+                        catch (Exception ex)
                         {
-                            ProjectData.SetProjectError(ex9);
-                            Exception ex10 = ex9;
-                            Console.WriteLine("設定ファイルの読み込みエラー" + ex10.Message);
+                            ProjectData.SetProjectError(ex);
+                            Console.WriteLine("設定ファイルの読み込みエラー" + ex.Message);
                             mRetrunValue = -90;
                             result = mRetrunValue;
                             ProjectData.ClearProjectError();
                         }
                     }
                 }
-                catch (Exception ex11)
+                catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(ex11);
-                    Exception ex12 = ex11;
-                    Console.WriteLine("予期せぬエラー" + ex12.Message);
+                    ProjectData.SetProjectError(ex);
+                    Console.WriteLine("予期せぬエラー" + ex.Message);
                     mRetrunValue = -99;
                     result = mRetrunValue;
                     ProjectData.ClearProjectError();
@@ -289,10 +282,9 @@ namespace eDocStamper2Command
                             File.Delete(mDbFilePath);
                         }
                     }
-                    catch (Exception ex13)
+                    catch (Exception ex)
                     {
-                        ProjectData.SetProjectError(ex13);
-                        Exception ex14 = ex13;
+                        ProjectData.SetProjectError(ex);
                         ProjectData.ClearProjectError();
                     }
                 }
@@ -322,8 +314,7 @@ namespace eDocStamper2Command
                 catch (Exception ex)
                 {
                     ProjectData.SetProjectError(ex);
-                    Exception ex2 = ex;
-                    throw ex2;
+                    throw ex;
                 }
                 finally
                 {
@@ -332,9 +323,8 @@ namespace eDocStamper2Command
                     // exception still reaches Main, which reports it as -90.
                     if (mFileList != null)
                     {
-                        AppFileListClass appFileListClass = mFileList;
-                        appFileListClass.Commit();
-                        appFileListClass.DisConnect();
+                        mFileList.Commit();
+                        mFileList.DisConnect();
                     }
                 }
             }
@@ -367,8 +357,7 @@ namespace eDocStamper2Command
                 catch (Exception ex)
                 {
                     ProjectData.SetProjectError(ex);
-                    Exception ex2 = ex;
-                    mMsg.MessageOut(ex2.Message, "エラー", "");
+                    mMsg.MessageOut(ex.Message, "エラー", "");
                     ProjectData.ClearProjectError();
                 }
                 finally
@@ -394,8 +383,7 @@ namespace eDocStamper2Command
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                mMsg.MessageOut(ex2.Message + "\r\n" + ex2.StackTrace, "エラー", "");
+                mMsg.MessageOut(ex.Message + "\r\n" + ex.StackTrace, "エラー", "");
                 ProjectData.ClearProjectError();
             }
         }

@@ -359,18 +359,12 @@ Public Class AppDataManagerClass
     Public Sub AfterProc()
 
         ' 自己生成した一時ファイルの削除
-        With mDataByName '処理名モジュールのLoop
+        With mDataByName.CreateThread("ProcStatus") '処理名モジュールのLoop
             For Each aThreadKey As String In .Key
                 Dim aThread As DataClass = .Thread(aThreadKey)
-                If aThreadKey = "ProcStatus" Then
-                    For Each aNameKey As String In aThread.Key
-                        Dim aNameThread As DataClass = aThread.Thread(aNameKey)
-                        If aNameThread.Exists("TargetTempFiles") Then
-                            For Each aFileName As String In CType(aNameThread.DataReference("TargetTempFiles"), ArrayList)
-                                FileSystemClass.DeleteFile(aFileName, 5)
-                            Next
-                        End If
-                        aNameThread = Nothing
+                If aThread.Exists("TargetTempFiles") Then
+                    For Each aFileName As String In CType(aThread.DataReference("TargetTempFiles"), ArrayList)
+                        FileSystemClass.DeleteFile(aFileName, 5)
                     Next
                 End If
                 aThread = Nothing

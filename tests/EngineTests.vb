@@ -202,6 +202,23 @@ Public Class EngineTests
         Assert.Equal({"a.txt"}, Directory.GetFiles(wIn).Select(Function(f) Path.GetFileName(f)))
     End Sub
 
+    ''' <summary>A file loop sorted on the pattern's first group, the number in each name.</summary>
+    <Fact>
+    Public Sub FileLoopSortsOnTheRegularExpressionGroup()
+        Dim wOut As String = Directory.CreateDirectory(Path.Combine(mDir, "out")).FullName
+        Dim wLoop As TreeDBClass = Node(mBatch, "LoopFile", "LoopFileType", "繰り返し", "chkLoopFileErrCatch=False", "chkLoopFileSort=True",
+                                        "cboLoopFileSortTarget=RegExp", "txtLoopFileSortRegEx=(\d)\.txt$", "cboLoopFileSortOrder=Ascending", "txtLoopFileUntil=")
+        Node(wLoop, "Copy", "FileCopyType", "コピー", "txtMoveCopyFolderTo=" & wOut, "chkMoveCopyRename=True",
+             "txtMoveCopyRename={%GET(FileLoopCount)}_{%GET(FileName)}", "cboMoveCopyOverlap=OverWrite")
+        Dim wFiles As String() = {"x3.txt", "y1.txt", "z2.txt"}.Select(Function(f) Path.Combine(mDir, f)).ToArray()
+        Array.ForEach(wFiles, Sub(f) File.WriteAllText(f, ""))
+
+        Run(wFiles)
+
+        Assert.Empty(Errors())
+        Assert.Equal({"1_y1.txt", "2_z2.txt", "3_x3.txt"}, Directory.GetFiles(wOut).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
+    End Sub
+
     ''' <summary>
     ''' Pastes, closes without saving, re-documents (annotations burned in) and images the file
     ''' with a given resolution.

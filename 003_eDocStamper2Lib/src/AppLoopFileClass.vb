@@ -235,6 +235,7 @@ Public Class AppLoopFileClass
 
             If .Thread("chkLoopFileSort").DataValue("Checked") = "True" Then
                 vSortTarget = .Thread("cboLoopFileSortTarget").DataValue("SelectedValue")
+                If vSortTarget = "RegExp" Then vMatchRegExGroup2 = .Thread("txtLoopFileSortRegEx").DataValue("Text")
             End If
             Dim sql As New SqlCreateClass(New SqlModuleSQLite(), mFileList.SQL)
             sql.AddTable("FileListAfterEdit")
